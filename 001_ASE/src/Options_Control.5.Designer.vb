@@ -1,0 +1,61 @@
+Partial Class Options_Control
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents cbo_FSVersion As System.Windows.Forms.ComboBox
+    Friend WithEvents pnl_visibility As System.Windows.Forms.Panel
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents btn_load_options As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_save As HiFiSimControls.HiFiButton
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents btn_cancel As HiFiSimControls.HiFiButton
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents gb_visibility As System.Windows.Forms.GroupBox
+    Friend WithEvents chk_enable_visibility_graduation As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_disable_haze_layer As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_fog_layer_generation As System.Windows.Forms.CheckBox
+    Friend WithEvents pnl_general As System.Windows.Forms.Panel
+    Friend WithEvents gb_startup_and_general As System.Windows.Forms.GroupBox
+    Friend WithEvents chk_voice_atis As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_play_startup_sound As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_force_destination_wx_zone As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_disable_ground_updates As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_Vatsim_Weather As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_automatic_downloads As System.Windows.Forms.CheckBox
+    Friend WithEvents pnl_clouds As System.Windows.Forms.Panel
+    Friend WithEvents gb_clouds_and_precip As System.Windows.Forms.GroupBox
+    Friend WithEvents pnl_wind As System.Windows.Forms.Panel
+    Friend WithEvents gb_winds_and_turb As System.Windows.Forms.GroupBox
+    Friend WithEvents chk_disable_winds_aloft As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_enable_direct_wind_control As System.Windows.Forms.CheckBox
+    Friend WithEvents btn_general_options As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_cloud_options As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_wind_options As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_visibility_options As HiFiSimControls.HiFiButton
+    Friend WithEvents pic_vis As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ol_MaximumUpperVisibility As System.Windows.Forms.Label
+    Friend WithEvents os_MaximumUpperVisibility As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents ol_MinimumVisibility As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents ol_MaximumVisibility As System.Windows.Forms.Label
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents os_MinimumVisibility As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents os_MaximumVisibility As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents ol_MinimumWindTurbulence As System.Windows.Forms.Label
+    Friend WithEvents ol_MaximumWindTurbulence As System.Windows.Forms.Label
+    Friend WithEvents ol_MinimumWindShear As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents ol_MaximumWindShear As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,60 @@
+Partial Class Options_Control
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents ol_MaximumSurfaceWind As System.Windows.Forms.Label
+    Friend WithEvents os_MinimumWindTurbulence As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents os_MinimumWindShear As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents os_MaximumWindShear As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents os_MaximumSurfaceWind As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents os_MaximumWindTurbulence As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents ol_stratuscloudoccurrence As System.Windows.Forms.Label
+    Friend WithEvents os_stratuscloudoccurrence As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents ol_MaximumCloudIcing As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents ol_MinimumCloudIcing As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents ol_CAVOKCloudGeneration As System.Windows.Forms.Label
+    Friend WithEvents ol_MaximumCloudTurbulence As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents ol_NoDataCloudGeneration As System.Windows.Forms.Label
+    Friend WithEvents ol_MinimumCloudTurbulence As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents ol_CirrusCloudGeneration As System.Windows.Forms.Label
+    Friend WithEvents ol_MaximumCloudLayers As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents os_MaximumCloudIcing As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents os_MinimumCloudIcing As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents os_CAVOKCloudGeneration As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents os_NoDataCloudGeneration As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents os_MaximumCloudTurbulence As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents os_CirrusCloudGeneration As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents os_MinimumCloudTurbulence As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents os_MaximumCloudLayers As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents oc_ForceHighPriority As System.Windows.Forms.CheckBox
+    Friend WithEvents ol_AutomaticDownloadInterval As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents os_AutomaticDownloadInterval As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents ol_DynamicRateofChange As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents os_DynamicRateofChange As HiFiSimControls.HiFiTrackBar
+    Friend WithEvents chk_Msgs As System.Windows.Forms.CheckBox
+    Friend WithEvents cbo_options_files As System.Windows.Forms.ComboBox
+
+End Class
