@@ -36,10 +36,10 @@
         Dim TreeNode11 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("Contact Support")
         Dim TreeNode12 As System.Windows.Forms.TreeNode = New System.Windows.Forms.TreeNode("Support", New System.Windows.Forms.TreeNode() {TreeNode10, TreeNode11})
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.btn_NavHome = New DraroFenSimControls.DraroFenButton
-        Me.btn_BrowserRefresh = New DraroFenSimControls.DraroFenButton
-        Me.btn_BrowserBack = New DraroFenSimControls.DraroFenButton
-        Me.btn_BrowserFwd = New DraroFenSimControls.DraroFenButton
+        Me.btn_NavHome = New HiFiSimControls.HiFiButton
+        Me.btn_BrowserRefresh = New HiFiSimControls.HiFiButton
+        Me.btn_BrowserBack = New HiFiSimControls.HiFiButton
+        Me.btn_BrowserFwd = New HiFiSimControls.HiFiButton
         Me.TreeView1 = New System.Windows.Forms.TreeView
         Me.TextBox_ASLog = New System.Windows.Forms.TextBox
         Me.WebBrowser1 = New System.Windows.Forms.WebBrowser
@@ -59,7 +59,7 @@
         Me.btn_NavHome.ButtonColorDisabled = System.Drawing.Color.FromArgb(CType(CType(132, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(132, Byte), Integer))
         Me.btn_NavHome.ButtonColorHover = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(122, Byte), Integer), CType(CType(87, Byte), Integer))
         Me.btn_NavHome.ButtonColorNormal = System.Drawing.Color.FromArgb(CType(CType(90, Byte), Integer), CType(CType(162, Byte), Integer), CType(CType(214, Byte), Integer))
-        Me.btn_NavHome.ButtonDefaultImage = CType(0, DraroFenSimControls.DraroFenButton.EmbeddedStruct)
+        Me.btn_NavHome.ButtonDefaultImage = CType(0, HiFiSimControls.HiFiButton.EmbeddedStruct)
         Me.btn_NavHome.ButtonImageDisabled = CType(resources.GetObject("btn_NavHome.ButtonImageDisabled"), System.Drawing.Bitmap)
         Me.btn_NavHome.ButtonImageDown = CType(resources.GetObject("btn_NavHome.ButtonImageDown"), System.Drawing.Bitmap)
         Me.btn_NavHome.ButtonImageNormal = CType(resources.GetObject("btn_NavHome.ButtonImageNormal"), System.Drawing.Bitmap)
@@ -71,7 +71,7 @@
         Me.btn_NavHome.IconImage = Nothing
         Me.btn_NavHome.IconPaddingX = 0
         Me.btn_NavHome.IconPaddingY = 0
-        Me.btn_NavHome.IconSize = DraroFenSimControls.DraroFenButton.IconSizes.Size_Small
+        Me.btn_NavHome.IconSize = HiFiSimControls.HiFiButton.IconSizes.Size_Small
         Me.btn_NavHome.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_NavHome.ImagePaddingX = 14
         Me.btn_NavHome.ImagePaddingY = 5
@@ -98,7 +98,7 @@
         Me.btn_BrowserRefresh.ButtonColorDisabled = System.Drawing.Color.FromArgb(CType(CType(132, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(132, Byte), Integer))
         Me.btn_BrowserRefresh.ButtonColorHover = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(122, Byte), Integer), CType(CType(87, Byte), Integer))
         Me.btn_BrowserRefresh.ButtonColorNormal = System.Drawing.Color.FromArgb(CType(CType(90, Byte), Integer), CType(CType(162, Byte), Integer), CType(CType(214, Byte), Integer))
-        Me.btn_BrowserRefresh.ButtonDefaultImage = CType(0, DraroFenSimControls.DraroFenButton.EmbeddedStruct)
+        Me.btn_BrowserRefresh.ButtonDefaultImage = CType(0, HiFiSimControls.HiFiButton.EmbeddedStruct)
         Me.btn_BrowserRefresh.ButtonImageDisabled = CType(resources.GetObject("btn_BrowserRefresh.ButtonImageDisabled"), System.Drawing.Bitmap)
         Me.btn_BrowserRefresh.ButtonImageDown = CType(resources.GetObject("btn_BrowserRefresh.ButtonImageDown"), System.Drawing.Bitmap)
         Me.btn_BrowserRefresh.ButtonImageNormal = CType(resources.GetObject("btn_BrowserRefresh.ButtonImageNormal"), System.Drawing.Bitmap)
@@ -110,7 +110,7 @@
         Me.btn_BrowserRefresh.IconImage = Nothing
         Me.btn_BrowserRefresh.IconPaddingX = 0
         Me.btn_BrowserRefresh.IconPaddingY = 0
-        Me.btn_BrowserRefresh.IconSize = DraroFenSimControls.DraroFenButton.IconSizes.Size_Small
+        Me.btn_BrowserRefresh.IconSize = HiFiSimControls.HiFiButton.IconSizes.Size_Small
         Me.btn_BrowserRefresh.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_BrowserRefresh.ImagePaddingX = 14
         Me.btn_BrowserRefresh.ImagePaddingY = 5
@@ -137,7 +137,7 @@
         Me.btn_BrowserBack.ButtonColorDisabled = System.Drawing.Color.FromArgb(CType(CType(132, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(132, Byte), Integer))
         Me.btn_BrowserBack.ButtonColorHover = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(122, Byte), Integer), CType(CType(87, Byte), Integer))
         Me.btn_BrowserBack.ButtonColorNormal = System.Drawing.Color.FromArgb(CType(CType(90, Byte), Integer), CType(CType(162, Byte), Integer), CType(CType(214, Byte), Integer))
-        Me.btn_BrowserBack.ButtonDefaultImage = CType(0, DraroFenSimControls.DraroFenButton.EmbeddedStruct)
+        Me.btn_BrowserBack.ButtonDefaultImage = CType(0, HiFiSimControls.HiFiButton.EmbeddedStruct)
         Me.btn_BrowserBack.ButtonImageDisabled = CType(resources.GetObject("btn_BrowserBack.ButtonImageDisabled"), System.Drawing.Bitmap)
         Me.btn_BrowserBack.ButtonImageDown = CType(resources.GetObject("btn_BrowserBack.ButtonImageDown"), System.Drawing.Bitmap)
         Me.btn_BrowserBack.ButtonImageNormal = CType(resources.GetObject("btn_BrowserBack.ButtonImageNormal"), System.Drawing.Bitmap)
@@ -149,7 +149,7 @@
         Me.btn_BrowserBack.IconImage = Nothing
         Me.btn_BrowserBack.IconPaddingX = 0
         Me.btn_BrowserBack.IconPaddingY = 0
-        Me.btn_BrowserBack.IconSize = DraroFenSimControls.DraroFenButton.IconSizes.Size_Small
+        Me.btn_BrowserBack.IconSize = HiFiSimControls.HiFiButton.IconSizes.Size_Small
         Me.btn_BrowserBack.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_BrowserBack.ImagePaddingX = 14
         Me.btn_BrowserBack.ImagePaddingY = 5
@@ -176,7 +176,7 @@
         Me.btn_BrowserFwd.ButtonColorDisabled = System.Drawing.Color.FromArgb(CType(CType(132, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(132, Byte), Integer))
         Me.btn_BrowserFwd.ButtonColorHover = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(122, Byte), Integer), CType(CType(87, Byte), Integer))
         Me.btn_BrowserFwd.ButtonColorNormal = System.Drawing.Color.FromArgb(CType(CType(90, Byte), Integer), CType(CType(162, Byte), Integer), CType(CType(214, Byte), Integer))
-        Me.btn_BrowserFwd.ButtonDefaultImage = CType(0, DraroFenSimControls.DraroFenButton.EmbeddedStruct)
+        Me.btn_BrowserFwd.ButtonDefaultImage = CType(0, HiFiSimControls.HiFiButton.EmbeddedStruct)
         Me.btn_BrowserFwd.ButtonImageDisabled = CType(resources.GetObject("btn_BrowserFwd.ButtonImageDisabled"), System.Drawing.Bitmap)
         Me.btn_BrowserFwd.ButtonImageDown = CType(resources.GetObject("btn_BrowserFwd.ButtonImageDown"), System.Drawing.Bitmap)
         Me.btn_BrowserFwd.ButtonImageNormal = CType(resources.GetObject("btn_BrowserFwd.ButtonImageNormal"), System.Drawing.Bitmap)
@@ -188,7 +188,7 @@
         Me.btn_BrowserFwd.IconImage = Nothing
         Me.btn_BrowserFwd.IconPaddingX = 0
         Me.btn_BrowserFwd.IconPaddingY = 0
-        Me.btn_BrowserFwd.IconSize = DraroFenSimControls.DraroFenButton.IconSizes.Size_Small
+        Me.btn_BrowserFwd.IconSize = HiFiSimControls.HiFiButton.IconSizes.Size_Small
         Me.btn_BrowserFwd.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_BrowserFwd.ImagePaddingX = 14
         Me.btn_BrowserFwd.ImagePaddingY = 5
@@ -347,11 +347,11 @@
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents btn_NavHome As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_NavHome As HiFiSimControls.HiFiButton
     Friend WithEvents cbo_URL As System.Windows.Forms.ComboBox
-    Friend WithEvents btn_BrowserRefresh As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_BrowserBack As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_BrowserFwd As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_BrowserRefresh As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_BrowserBack As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_BrowserFwd As HiFiSimControls.HiFiButton
     Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
     Friend WithEvents TextBox_ASLog As System.Windows.Forms.TextBox
     Friend WithEvents Timer1 As System.Windows.Forms.Timer

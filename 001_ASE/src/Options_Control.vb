@@ -35,20 +35,20 @@ Partial Public Class Options_Control
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents ol_thermal_generation As System.Windows.Forms.Label
-    Friend WithEvents os_Thermal_Generation As DraroFenSimControls.DraroFenTrackBar
+    Friend WithEvents os_Thermal_Generation As HiFiSimControls.HiFiTrackBar
     Friend WithEvents Label78 As System.Windows.Forms.Label
     Friend WithEvents ol_Maximum_Updraft_Thermal_Rate As System.Windows.Forms.Label
-    Friend WithEvents os_Maximum_Updraft_Thermal_Rate As DraroFenSimControls.DraroFenTrackBar
+    Friend WithEvents os_Maximum_Updraft_Thermal_Rate As HiFiSimControls.HiFiTrackBar
     Friend WithEvents Label85 As System.Windows.Forms.Label
     Friend WithEvents Label86 As System.Windows.Forms.Label
     Friend WithEvents Label87 As System.Windows.Forms.Label
     Friend WithEvents ol_Maximum_Downdraft_Rate As System.Windows.Forms.Label
-    Friend WithEvents os_Maximum_Downdraft_Rate As DraroFenSimControls.DraroFenTrackBar
+    Friend WithEvents os_Maximum_Downdraft_Rate As HiFiSimControls.HiFiTrackBar
     Friend WithEvents Label89 As System.Windows.Forms.Label
     Friend WithEvents Label90 As System.Windows.Forms.Label
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents Label49 As System.Windows.Forms.Label
-    Friend WithEvents os_WakeStrength As DraroFenSimControls.DraroFenTrackBar
+    Friend WithEvents os_WakeStrength As HiFiSimControls.HiFiTrackBar
     Friend WithEvents oc_CreateVirtualStations As System.Windows.Forms.CheckBox
     Friend WithEvents oc_EnhanceRouteCoverage As System.Windows.Forms.CheckBox
     Friend WithEvents oc_DepictHurricanes As System.Windows.Forms.CheckBox

@@ -18,33 +18,33 @@ Partial Public Class Wx_Config_Control
     Friend WithEvents cbo_PrecipStrength As System.Windows.Forms.ComboBox
     Friend WithEvents cbo_PrecipType As System.Windows.Forms.ComboBox
     Friend WithEvents txt_StationID As System.Windows.Forms.TextBox
-    Friend WithEvents btn_Map As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_Map As HiFiSimControls.HiFiButton
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents btn_SaveMetar As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_SaveMetar As HiFiSimControls.HiFiButton
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents btn_Download As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_Download As HiFiSimControls.HiFiButton
     Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents btn_LoadMetar As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_LoadMetar As HiFiSimControls.HiFiButton
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents btn_CurrentWeather As DraroFenSimControls.DraroFenButton
-    Friend WithEvents btn_CancelMetar As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_CurrentWeather As HiFiSimControls.HiFiButton
+    Friend WithEvents btn_CancelMetar As HiFiSimControls.HiFiButton
     Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents btn_ApplyWeather As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_ApplyWeather As HiFiSimControls.HiFiButton
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents btn_Summary As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_Summary As HiFiSimControls.HiFiButton
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents btn_ParseMetar As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_ParseMetar As HiFiSimControls.HiFiButton
     Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents btn_DeleteCloudLayer As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_DeleteCloudLayer As HiFiSimControls.HiFiButton
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label28 As System.Windows.Forms.Label
-    Friend WithEvents btn_EditWindLayer As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_EditWindLayer As HiFiSimControls.HiFiButton
     Friend WithEvents Label34 As System.Windows.Forms.Label
-    Friend WithEvents btn_AddCloudLayer As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_AddCloudLayer As HiFiSimControls.HiFiButton
     Friend WithEvents Label36 As System.Windows.Forms.Label
-    Friend WithEvents btn_AddWindLayer As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_AddWindLayer As HiFiSimControls.HiFiButton
     Friend WithEvents Label37 As System.Windows.Forms.Label
-    Friend WithEvents btn_EditCloudLayer As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_EditCloudLayer As HiFiSimControls.HiFiButton
     Friend WithEvents Label38 As System.Windows.Forms.Label
     Friend WithEvents cb_pressunits As System.Windows.Forms.ComboBox
     Friend WithEvents Label39 As System.Windows.Forms.Label

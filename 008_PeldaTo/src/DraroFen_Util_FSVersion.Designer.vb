@@ -25,7 +25,7 @@ Partial Class DraroFen_Util_FSVersion
         Me.cboFSVersion = New System.Windows.Forms.ComboBox
         Me.lbl_Message = New System.Windows.Forms.Label
         Me.Label26 = New System.Windows.Forms.Label
-        Me.btn_OK = New DraroFenSimControls.DraroFenButton
+        Me.btn_OK = New HiFiSimControls.HiFiButton
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -95,7 +95,7 @@ Partial Class DraroFen_Util_FSVersion
         Me.btn_OK.ButtonColorDisabled = System.Drawing.Color.FromArgb(CType(CType(132, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(132, Byte), Integer))
         Me.btn_OK.ButtonColorHover = System.Drawing.Color.FromArgb(CType(CType(59, Byte), Integer), CType(CType(122, Byte), Integer), CType(CType(87, Byte), Integer))
         Me.btn_OK.ButtonColorNormal = System.Drawing.Color.FromArgb(CType(CType(90, Byte), Integer), CType(CType(162, Byte), Integer), CType(CType(214, Byte), Integer))
-        Me.btn_OK.ButtonDefaultImage = DraroFenSimControls.DraroFenButton.EmbeddedStruct.None
+        Me.btn_OK.ButtonDefaultImage = HiFiSimControls.HiFiButton.EmbeddedStruct.None
         Me.btn_OK.ButtonImageDisabled = CType(resources.GetObject("btn_OK.ButtonImageDisabled"), System.Drawing.Bitmap)
         Me.btn_OK.ButtonImageDown = CType(resources.GetObject("btn_OK.ButtonImageDown"), System.Drawing.Bitmap)
         Me.btn_OK.ButtonImageNormal = CType(resources.GetObject("btn_OK.ButtonImageNormal"), System.Drawing.Bitmap)
@@ -107,7 +107,7 @@ Partial Class DraroFen_Util_FSVersion
         Me.btn_OK.IconImage = Nothing
         Me.btn_OK.IconPaddingX = 0
         Me.btn_OK.IconPaddingY = 0
-        Me.btn_OK.IconSize = DraroFenSimControls.DraroFenButton.IconSizes.isFortyEight
+        Me.btn_OK.IconSize = HiFiSimControls.HiFiButton.IconSizes.isFortyEight
         Me.btn_OK.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.btn_OK.ImagePaddingX = 0
         Me.btn_OK.ImagePaddingY = 0
@@ -155,6 +155,6 @@ Partial Class DraroFen_Util_FSVersion
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents lbl_Message As System.Windows.Forms.Label
     Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents btn_OK As DraroFenSimControls.DraroFenButton
+    Friend WithEvents btn_OK As HiFiSimControls.HiFiButton
     Friend WithEvents cboFSVersion As System.Windows.Forms.ComboBox
 End Class
