@@ -284,18 +284,19 @@ Public Class HiFi_Util_Msg
         Select Case IconImage
             Case eMessageIcon.msgInformation
                 ' Icons are read from the Media folder beside the executable, and a missing file
-                ' makes New Bitmap throw during Load.
-                pic_Icon.Image = New Bitmap(appPath & "\Media\Information.png")
+                ' makes New Bitmap throw during Load. Path.Combine: GDI+ opens the file itself and
+                ' takes no backslashes outside Windows.
+                pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Information.png"))
             Case eMessageIcon.msgExclamation
-                pic_Icon.Image = New Bitmap(appPath & "\Media\Exclamation.png")
+                pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Exclamation.png"))
             Case eMessageIcon.msgError
-                pic_Icon.Image = New Bitmap(appPath & "\Media\Error.png")
+                pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Error.png"))
             Case eMessageIcon.msgProgress
-                pic_Icon.Image = New Bitmap(appPath & "\Media\Progress.png")
+                pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Progress.png"))
             Case eMessageIcon.msgQuestion
-                pic_Icon.Image = New Bitmap(appPath & "\Media\Question.png")
+                pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Question.png"))
             Case Else
-                pic_Icon.Image = New Bitmap(appPath & "\Media\Information.png")
+                pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Information.png"))
         End Select
 
         ' A scale of 0 is treated as 1.
