@@ -12,7 +12,7 @@ Public Class HiFi_Util_Msg
         None = 3
     End Enum
     ''' <summary>
-    ''' Of the 5, Information, Exclamation, Question, Error, Progress
+    ''' Of the 6, Information, Exclamation, Question, Error, Progress, None (no icon)
     ''' </summary>
     Public Enum eMessageIcon
         msgInformation = 0
@@ -20,6 +20,7 @@ Public Class HiFi_Util_Msg
         msgQuestion = 2
         msgError = 3
         msgProgress = 4
+        msgNone = 5
     End Enum
 
     Public Enum eResult
@@ -295,6 +296,8 @@ Public Class HiFi_Util_Msg
                 pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Progress.png"))
             Case eMessageIcon.msgQuestion
                 pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Question.png"))
+            Case eMessageIcon.msgNone
+                pic_Icon.Image = Nothing
             Case Else
                 pic_Icon.Image = New Bitmap(IO.Path.Combine(appPath, "Media", "Information.png"))
         End Select
