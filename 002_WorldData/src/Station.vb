@@ -13,6 +13,11 @@ Public Class Station
         Airport
         WeatherReportingStation
         DynamicStation
+        Runway
+        ' Other names the callers use: a station under its ICAO id is an airport, a generated
+        ' (virtual) station is a dynamic one.
+        ICAO = Airport
+        RemoteStation = DynamicStation
     End Enum
 
     ''' <summary>

@@ -33,13 +33,13 @@ Public Class WMM
 				FileClose(FNum)
 				'
 				'===============================================================
-				PeldaTo.HiFi_Logging.LogMessage(AppDataPath, "World Magnetic Model has been loaded...", "ASE_Log.txt", True, True)
+				PeldaTo.DraroFen_Logging.LogMessage(AppDataPath, "World Magnetic Model has been loaded...", "ASE_Log.txt", True, True)
 				'
 			End If
 		Catch Exc As Exception
 			' Load errors are logged and not rethrown, so construction still succeeds,
 			' possibly with only part of the file read.
-			PeldaTo.HiFi_Logging.LogMessage(AppDataPath, "Error loading WMM data: " & Exc.Message, "ASE_Log.txt", True, True)
+			PeldaTo.DraroFen_Logging.LogMessage(AppDataPath, "Error loading WMM data: " & Exc.Message, "ASE_Log.txt", True, True)
 		End Try
 
 	End Sub

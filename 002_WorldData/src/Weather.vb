@@ -19,6 +19,19 @@ Public Class Weather
 		Dim Shear As Byte
 		Dim TopShape As Byte
 		Dim IcingRate As Byte
+		''' <summary>
+		''' TypeCloud codes: 1 cirrus, 8 stratus, 9 cumulus, 10 cumulonimbus.
+		''' </summary>
+		Public Enum CloudFeature As Byte
+			Cirrus = 1
+			Stratus = 8
+			Cumulus = 9
+			Cumulonimbus = 10
+		End Enum
+		''' <summary>
+		''' The non-precipitating layer cloud: stratus (with precipitation it is encoded as nimbostratus).
+		''' </summary>
+		Public Const NonPrec As Byte = CloudFeature.Stratus
 	End Structure
 
 	''' <summary>
