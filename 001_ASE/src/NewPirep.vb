@@ -11,7 +11,7 @@ Public Class NewPirep
 
         'Create the POST
         postString = "http://wxreports.example/awas/pirep/post_pirep.php?licensekey=" & _
-                NorroVia.HiFi_License.Licensekey
+                NorroVia.DraroFen_License.Licensekey
 
         'Truncate the pirep strings as necessary to prevent the post from being too long.
         If pirep.LocationText.Length > 45 Then
@@ -32,7 +32,7 @@ Public Class NewPirep
         pirep.PirepString = Replace(pirep.PirepString, "'", "")
 
 
-        postString &= "&machinecode=" & NorroVia.HiFi_License.LC.Generate_MachineCode( _
+        postString &= "&machinecode=" & NorroVia.DraroFen_License.LC.Generate_MachineCode( _
                             ASA_Data.ASAAppData)
 
         'Add the string, floating point values in the pirep.  They can come across in 
