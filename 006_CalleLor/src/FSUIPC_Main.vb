@@ -71,7 +71,7 @@ Public Class FSUIPC_Main
     End Sub
 
     Private Sub mTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mTimer.Tick
-
+        Receive()
     End Sub
 
     Public Sub Receive()
