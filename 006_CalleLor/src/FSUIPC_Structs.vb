@@ -93,6 +93,7 @@ Public Class FSUIPC_Structs
         Dim magVar As Single
         Dim timeOfDay As Int32
         Dim trueheading As Single
+        Dim groundaltitude As Int32
     End Structure
     Public Structure Struct6
 

@@ -34,7 +34,7 @@ Public Class Sim_Main
     Dim mFSVersion As String
     Dim mLoggingPath As String
     Private WithEvents mSimConnect1 As TalriNor.SimConnect_Main
-    Private WithEvents mSimConnect2 As DraroFenSimConnect2.SimConnect_Main
+    Private WithEvents mSimConnect2 As TalriNor.SimConnect_Main
     Private currAmbWindSpd As Integer
     Private currAmbWindDir As Integer
     Private WithEvents mFSUIPC As FSUIPC_Main
@@ -108,7 +108,7 @@ Public Class Sim_Main
             ' Throwing here jumps straight into the SP1 fallback in the Catch block, so forcing
             ' SP1 shares the same path as a failed SP2 load.
             If SP1Force Then Throw New Exception("SP1 Force Mode")
-            If mSimConnect2 Is Nothing Then mSimConnect2 = New DraroFenSimConnect2.SimConnect_Main(mLoggingPath)
+            If mSimConnect2 Is Nothing Then mSimConnect2 = New TalriNor.SimConnect_Main(mLoggingPath)
             ' Only the SP2 path assigns SimConnectVersion; the SP1 path leaves it unchanged.
             SimConnectVersion = "SP2"
             DraroFen_Logging.LogMessage(mLoggingPath, "SimConnect SP2 instantiated!", "ASE_Log.txt", True, True)
@@ -490,7 +490,7 @@ Public Class Sim_Main
                     mSimConnect1.SendRotation(InputStruct)
                 End If
                 If Not mSimConnect2 Is Nothing Then
-                    Dim InputStruct As New DraroFenSimConnect2.SimConnectStructs.Struct10
+                    Dim InputStruct As New TalriNor.SimConnectStructs.Struct10
                     InputStruct.RotationZ = Rot
                     mSimConnect2.SendRotation(InputStruct)
                 End If
@@ -582,7 +582,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendAmbient(ByVal value As TalriNor.SimConnectStructs.Struct12) Handles mSimConnect1.sendAmbient
         mSimConnect_sendAmbient_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendAmbient(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct12) Handles mSimConnect2.sendAmbient
+    Private Sub mSimConnect2_sendAmbient(ByVal value As TalriNor.SimConnectStructs.Struct12) Handles mSimConnect2.sendAmbient
         mSimConnect_sendAmbient_Common(value)
     End Sub
     ''' <summary>
@@ -597,7 +597,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendGeneralData(ByVal value As TalriNor.SimConnectStructs.Struct1) Handles mSimConnect1.sendGeneralData
         mSimConnect_sendGeneralData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendGeneralData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct1) Handles mSimConnect2.sendGeneralData
+    Private Sub mSimConnect2_sendGeneralData(ByVal value As TalriNor.SimConnectStructs.Struct1) Handles mSimConnect2.sendGeneralData
         mSimConnect_sendGeneralData_Common(value)
     End Sub
     ''' <summary>
@@ -623,7 +623,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendLightingData(ByVal value As TalriNor.SimConnectStructs.Struct2) Handles mSimConnect1.sendLightingData
         mSimConnect_sendLightingData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendLightingData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct2) Handles mSimConnect2.sendLightingData
+    Private Sub mSimConnect2_sendLightingData(ByVal value As TalriNor.SimConnectStructs.Struct2) Handles mSimConnect2.sendLightingData
         mSimConnect_sendLightingData_Common(value)
     End Sub
     Private Sub mSimConnect_sendLightingData_Common(ByVal value As Object)
@@ -646,7 +646,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendInstrumentData(ByVal value As TalriNor.SimConnectStructs.Struct3) Handles mSimConnect1.sendInstrumentData
         mSimConnect_sendInstrumentData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendInstrumentData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct3) Handles mSimConnect2.sendInstrumentData
+    Private Sub mSimConnect2_sendInstrumentData(ByVal value As TalriNor.SimConnectStructs.Struct3) Handles mSimConnect2.sendInstrumentData
         mSimConnect_sendInstrumentData_Common(value)
     End Sub
     Private Sub mSimConnect_sendInstrumentData_Common(ByVal value As Object)
@@ -666,7 +666,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendEngineData(ByVal value As TalriNor.SimConnectStructs.Struct4) Handles mSimConnect1.sendEngineData
         mSimConnect_sendEngineData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendEngineData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct4) Handles mSimConnect2.sendEngineData
+    Private Sub mSimConnect2_sendEngineData(ByVal value As TalriNor.SimConnectStructs.Struct4) Handles mSimConnect2.sendEngineData
         mSimConnect_sendEngineData_Common(value)
     End Sub
     Private Sub mSimConnect_sendEngineData_Common(ByVal value As Object)
@@ -692,7 +692,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendEnvironmentData(ByVal value As TalriNor.SimConnectStructs.Struct5) Handles mSimConnect1.sendEnvironmentData
         mSimConnect_sendEnvironmentData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendEnvironmentData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct5) Handles mSimConnect2.sendEnvironmentData
+    Private Sub mSimConnect2_sendEnvironmentData(ByVal value As TalriNor.SimConnectStructs.Struct5) Handles mSimConnect2.sendEnvironmentData
         mSimConnect_sendEnvironmentData_Common(value)
     End Sub
     Private Sub mSimConnect_sendEnvironmentData_Common(ByVal value As Object)
@@ -716,7 +716,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendControlData(ByVal value As TalriNor.SimConnectStructs.Struct6) Handles mSimConnect1.sendControlData
         mSimConnect_sendControlData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendControlData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct6) Handles mSimConnect2.sendControlData
+    Private Sub mSimConnect2_sendControlData(ByVal value As TalriNor.SimConnectStructs.Struct6) Handles mSimConnect2.sendControlData
         mSimConnect_sendControlData_Common(value)
     End Sub
     Private Sub mSimConnect_sendControlData_Common(ByVal value As Object)
@@ -741,7 +741,7 @@ Public Class Sim_Main
         mSimConnect_sendCofGData(value)
     End Sub
 
-    Private Sub mSimConnect2_sendCofGData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct8) Handles mSimConnect2.sendCofGData
+    Private Sub mSimConnect2_sendCofGData(ByVal value As TalriNor.SimConnectStructs.Struct8) Handles mSimConnect2.sendCofGData
         mSimConnect_sendCofGData(value)
     End Sub
 
@@ -760,7 +760,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendCommsData(ByVal value As TalriNor.SimConnectStructs.Struct9) Handles mSimConnect1.sendCommsData
         mSimConnect_sendCommsData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendCommsData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct9) Handles mSimConnect2.sendCommsData
+    Private Sub mSimConnect2_sendCommsData(ByVal value As TalriNor.SimConnectStructs.Struct9) Handles mSimConnect2.sendCommsData
         mSimConnect_sendCommsData_Common(value)
     End Sub
     Private Sub mSimConnect_sendCommsData_Common(ByVal value As Object)
@@ -787,7 +787,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendWeatherData(ByVal value As TalriNor.SimConnectStructs.StructWeather) Handles mSimConnect1.sendWeatherData
         mSimConnect_sendWeatherData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendWeatherData(ByVal value As DraroFenSimConnect2.SimConnectStructs.StructWeather) Handles mSimConnect2.sendWeatherData
+    Private Sub mSimConnect2_sendWeatherData(ByVal value As TalriNor.SimConnectStructs.StructWeather) Handles mSimConnect2.sendWeatherData
         mSimConnect_sendWeatherData_Common(value)
     End Sub
     ''' <summary>
@@ -801,7 +801,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendPayloadData(ByVal value As TalriNor.SimConnectStructs.Struct7) Handles mSimConnect1.sendPayloadData
         mSimConnect_sendPayloadData_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendPayloadData(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct7) Handles mSimConnect2.sendPayloadData
+    Private Sub mSimConnect2_sendPayloadData(ByVal value As TalriNor.SimConnectStructs.Struct7) Handles mSimConnect2.sendPayloadData
         mSimConnect_sendPayloadData_Common(value)
     End Sub
     ''' <summary>
@@ -898,7 +898,7 @@ Public Class Sim_Main
     Private Sub mSimConnect1_sendLocalAC(ByVal value As TalriNor.SimConnectStructs.Struct11) Handles mSimConnect1.sendLocalAC
         mSimConnect_sendLocalAC_Common(value)
     End Sub
-    Private Sub mSimConnect2_sendLocalAC(ByVal value As DraroFenSimConnect2.SimConnectStructs.Struct11) Handles mSimConnect2.sendLocalAC
+    Private Sub mSimConnect2_sendLocalAC(ByVal value As TalriNor.SimConnectStructs.Struct11) Handles mSimConnect2.sendLocalAC
         mSimConnect_sendLocalAC_Common(value)
     End Sub
     ''' <summary>
