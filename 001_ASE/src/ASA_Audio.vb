@@ -14,13 +14,13 @@ Public Class ASA_Audio
     End Enum
 
     ''' <summary>
-    ''' SND_FILENAME treats fileName as a path, and SND_ASYNC returns without waiting for playback.
-    ''' A missing file is logged to ASE_Log.txt instead of throwing.
+    ''' Plays the wave file without waiting for playback to end (SoundPlayer.Play, as winmm's
+    ''' SND_ASYNC Or SND_FILENAME did). A missing file is logged to ASE_Log.txt instead of throwing.
     ''' </summary>
     Public Shared Sub Play(ByVal fileName As String)
         Try
             If File.Exists(fileName) Then
-                PlaySound(fileName, IntPtr.Zero, PlaySoundFlags.SND_ASYNC Or PlaySoundFlags.SND_FILENAME)
+                Call New System.Media.SoundPlayer(fileName).Play()
             Else
                 LogMessage(ASA_Data.ASAAppData, fileName & " could not be found.  Please check the location and confirm that the file exists.", "ASE_Log.txt", True, True)
             End If

@@ -154,6 +154,10 @@ Public Class ASA_Data
     Public Shared ASAMapImage As ASA_Imagery
     Public Shared ASAOptions As ASA_Options
     Public Shared ForceSimConnectSP1Mode As Boolean = False
+    ''' <summary>
+    ''' The engine's worker threads, started by ASA_Engine.StartThreads and ended by CleanUp.
+    ''' </summary>
+    Public Shared wxt, syt, dlt, dlw, syn, voc, gst, tft, wts, imt, omt, scq As Threading.Thread
     Public Shared ForceCfgSave As Boolean = False
     Public Shared lockstorage As Boolean = True
 

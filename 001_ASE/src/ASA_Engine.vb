@@ -327,20 +327,46 @@ Public Class ASA_Engine
             CheckFS9WxMapping()
 
 
-            ' Init_Thread runs the slow file, MagVar and station loads in the background while the
-            ' main form is built on this thread. It ends by setting mMainUI.InitComplete.
-            Init_Thread.Start()
-
             'make sure main UI is popped
             UpdateProgress(myprog, "Loading Main form, please wait.........")
 
             mMainUI = New Main_UI
+
+            ' Init_Thread runs the slow file, MagVar and station loads in the background. It ends by
+            ' setting mMainUI.InitComplete, so it starts once mMainUI is there.
+            Init_Thread.Start()
             mMainUI.Timer1.Enabled = True
 
 
             If ForceCfgSave = True Then ASAOptions.SaveConfigFile()
 
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The program's start: the engine shows the splash, checks the licence and builds Main_UI;
+    ''' the message loop runs until ASA_ShutDown ends it. "-SP1" forces SimConnect SP1.
+    ''' </summary>
+    <STAThread()> _
+    Public Shared Sub Main(ByVal args() As String)
+        Application.EnableVisualStyles()
+        Dim dpi As Single = Graphics.FromHwnd(IntPtr.Zero).DpiX
+        Dim engine As New ASA_Engine(dpi, Array.IndexOf(args, "-SP1") >= 0)
+        Application.Run()
+        GC.KeepAlive(engine)
+    End Sub
+
+    ''' <summary>
+    ''' Connects to the simulator chosen at the start through ZalnoBex.Sim_Main; ASA_SimEvents
+    ''' takes its events, and Main_UI's loop tries again while it is not connected.
+    ''' </summary>
+    Private Sub InitialiseFSInterface()
+        Try
+            mConnect = New ZalnoBex.Sim_Main(fsVersion, ASAAppData)
+            mConnect.FSConnect(Not bASASwitchtoGlobal, False, True, ForceSimConnectSP1Mode)
+        Catch ex As Exception
+            DraroFen_Logging.LogMessage(ASAAppData, "Simulator interface could not be loaded: " & ex.Message, "ASE_Log.txt", True, True)
+        End Try
     End Sub
 
     Public Shared Sub New_Part_2()
@@ -496,8 +522,13 @@ Public Class ASA_Engine
 
 
     'Dest of the main wx ASE window
+    ''' <summary>
+    ''' Ends the program. With the licence refused there is no Main_UI and nothing else to end.
+    ''' </summary>
     Private Sub ASA_ShutDown()
-        Me.Finalize()
+        If mMainUI IsNot Nothing Then CleanUp()
+        If mSplash IsNot Nothing Then mSplash.Close()
+        Application.Exit()
     End Sub
 #End Region
 

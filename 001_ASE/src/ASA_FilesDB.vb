@@ -141,7 +141,7 @@ Public Class ASA_FilesDB
                                     If wxStation.StartsWith("$") Then wxStation = "9" & wxStation.Substring(1)
                                     Lat = WorldData.Station.IndexedStationData(wxType).StationData(x).Latitude
                                     Lon = WorldData.Station.IndexedStationData(wxType).StationData(x).Longitude
-                                    Elev = WorldData.Station.IndexedStationData(wxType).StationData(x).ElevationM()
+                                    Elev = WorldData.Station.IndexedStationData(wxType).StationData(x).ElevationM
                                     Ref = WorldData.Station.IndexedStationData(wxType).StationData(x).Name
                                     ' Longitude is stored as 0 to 360 east, so -75.5 becomes
                                     ' 284.5.

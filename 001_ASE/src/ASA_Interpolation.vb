@@ -54,7 +54,7 @@ Public Class ASA_Interpolation
             ' Positions within 80 of the destination take the destination's coordinates. The
             ' destination station itself is exempt so it still reports its own data.
             If FlightPlan.FlightPlanData.Destination.AirportICAO Is Nothing = False _
-           AndAlso CBool(ASA_Data.ASAOptions.Item("ForceDestinationWeatherZone")) = True Then
+           AndAlso CBool(ASA_Data.ASAOptions("ForceDestinationWeatherZone")) = True Then
                 Dim farcalc As Single = AvMath.LLFuncs.Calculate_Distance( _
                 Latitude, Longitude, _
                 FlightPlan.FlightPlanData.Destination.AirportDecimalLat, FlightPlan.FlightPlanData.Destination.AirportDecimalLon)

@@ -154,7 +154,7 @@ Public Class ASA_Options
         End If
     End Sub
 
-    Public ReadOnly Property GetOption(ByVal optname As String) As Object
+    Default Public ReadOnly Property GetOption(ByVal optname As String) As Object
         Get
             If Not optname Is Nothing Then
                 If Not pOptions Is Nothing Then

@@ -121,7 +121,14 @@ Public Class ASA_Paths
             PrintLine(opsfile, "UpdateRange=500")
             PrintLine(opsfile, "EnableWindSmoothing=True")
             PrintLine(opsfile, "EnableVisibilityGraduation=True")
-            PrintLine(opsfile, "EnableFogLayerSimulation=True")
+            PrintLine(opsfile, "FogLayerGeneration=True")
+            PrintLine(opsfile, "EnableDirectWindControl=False")
+            PrintLine(opsfile, "SupressOnGround=False")
+            PrintLine(opsfile, "VoiceATIS=False")
+            PrintLine(opsfile, "ForceDestinationWeatherZone=False")
+            PrintLine(opsfile, "RadarOutputDisable=False")
+            PrintLine(opsfile, "MaximumUpdraftThermalRate=1000")
+            PrintLine(opsfile, "MaximumDowndraftRate=1000")
             PrintLine(opsfile, "LocalSuppression=True")
             PrintLine(opsfile, "SuppressionRange=300")
             PrintLine(opsfile, "StartupWave=True")
@@ -204,8 +211,8 @@ Public Class ASA_Paths
         If System.IO.File.Exists(ASAAppData & "\ASEFSUIPC_Log.txt") Then
             Kill(ASAAppData & "\ASEFSUIPC_Log.txt")
         End If
-        If System.IO.File.Exists(ASAAppData & "\ASE_SimConnectionLog.txt") Then
-            Kill(ASAAppData & "\ASE_SimConnectionLog.txt")
+        If System.IO.File.Exists(ASAAppData & "\ASA_SimConnectionLog.txt") Then
+            Kill(ASAAppData & "\ASA_SimConnectionLog.txt")
         End If
         If System.IO.File.Exists(ASAAppData & "\FSUIPC_Error.log") Then
             Kill(ASAAppData & "\FSUIPC_Error.log")
@@ -340,6 +347,47 @@ Public Class ASA_Paths
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Puts a sound wxmapping.bin in each place the start checks: the simulator's Weather folder,
+    ''' StationsBackup and StationsEdits of the current version. A copy that is missing or under
+    ''' 300000 bytes gets the first sound one, or the one shipped in SimConnectFiles.
+    ''' </summary>
+    Friend Shared Sub RestoreWxMappingFile()
+        Dim simdir As String = IIf(fsVersion = "FSX", FSXPath, FS9Path)
+        Dim dirs() As String = {simdir & "\Weather", ASAAppData & "\StationsBackup\" & fsVersion, ASAAppData & "\StationsEdits\" & fsVersion}
+        If simdir Is Nothing Or simdir = "NONE" Or simdir = "SHUTDOWN" Then dirs(0) = Nothing
+        Dim good As String = ASAAppPath & "\SimConnectFiles\wxmapping.bin"
+        For Each d As String In dirs
+            If d IsNot Nothing AndAlso File.Exists(d & "\wxmapping.bin") AndAlso New FileInfo(d & "\wxmapping.bin").Length >= 300000 Then
+                good = d & "\wxmapping.bin"
+                Exit For
+            End If
+        Next
+        For Each d As String In dirs
+            If d IsNot Nothing AndAlso (Not File.Exists(d & "\wxmapping.bin") OrElse New FileInfo(d & "\wxmapping.bin").Length < 300000) Then
+                Try
+                    Directory.CreateDirectory(d)
+                    File.Copy(good, d & "\wxmapping.bin", True)
+                    LogMessage(ASAAppData, "Restored " & d & "\wxmapping.bin from " & good, "ASE_Log.txt", True, True)
+                Catch ex As Exception
+                    LogMessage(ASAAppData, "Could not restore " & d & "\wxmapping.bin: " & ex.Message, "ASE_Log.txt", True, True)
+                End Try
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' FS9 reads its weather stations from its own wxmapping.bin: a truncated one is put back.
+    ''' </summary>
+    Friend Shared Sub CheckFS9WxMapping()
+        If fsVersion = "FS9" And FS9Path <> "NONE" And FS9Path <> "SHUTDOWN" Then
+            Try
+                ASA_FilesDB.Verify_FS_wxmapping_File()
+            Catch ex As Exception
+                LogMessage(ASAAppData, "FS9 mapping file check failed: " & ex.Message, "ASE_Log.txt", True, True)
+            End Try
+        End If
+    End Sub
 
 #End Region
 

@@ -260,7 +260,7 @@ Public Class Main_UI
         AltF4 = False
         'warn if user wants to exit with fsx running
         Try
-            If ASA_Data.ASAOptions.Option_Items("CreateVirtualStations") And Not fastexit Then
+            If ASA_Data.ASAOptions("CreateVirtualStations") And Not fastexit Then
                 Dim fs As New System.Diagnostics.Process
                 Dim allproc As System.Diagnostics.Process()
                 allproc = System.Diagnostics.Process.GetProcesses
@@ -597,7 +597,7 @@ Public Class Main_UI
         ' The map is recentred on the station only when it is not locked to the FS position and
         ' the lookup returned an ICAO id.
         If Not ASA_Data.mMap.chk_lock_to_FS_position.Checked Then
-            Dim tStation As WorldData.Station.StationStruct = WorldData.Station.get_StationLookup(ASA_Data.SeekStation, True)
+            Dim tStation As WorldData.Station.StationStruct = WorldData.Station.StationLookup(ASA_Data.SeekStation, True)
             If Not tStation.ICAOID Is Nothing Then
                 ASA_Data.ASAMapImage.RefLat = tStation.Latitude
                 ASA_Data.ASAMapImage.RefLon = tStation.Longitude
