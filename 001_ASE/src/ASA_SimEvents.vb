@@ -78,7 +78,7 @@ Public Class ASA_SimEvents
     End Sub
 
     Private Shared Sub mConnect_sendGeneralMessage(ByVal value As String) Handles mConnect.sendGeneralMessage
-        HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "Sim general message:" + value, "ASE_SimConnectionLog.txt", False, True)
+        HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "Sim general message:" + value, "ASA_SimConnectionLog.txt", False, True)
     End Sub
 
     Private Shared Sub mConnect_sendInstrumentData(ByVal value As Struct3) Handles mConnect.sendInstrumentData
