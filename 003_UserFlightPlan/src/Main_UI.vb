@@ -209,8 +209,8 @@ Public Class Main_UI
             departureError = New PeldaTo.HiFi_Util_Msg(mAutoscaleSize)
             departureError.Message = "Please choose a proper Departure ICAO ID"
             departureError.Title = "Departure ID not found"
-            departureError.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OK_Only
-            departureError.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.Information
+            departureError.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OkOnly
+            departureError.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgInformation
 
             departureError.ShowDialog()
             Exit Sub
@@ -218,8 +218,8 @@ Public Class Main_UI
             destinationError = New PeldaTo.HiFi_Util_Msg(mAutoscaleSize)
             destinationError.Message = "Please choose a proper Destination ICAO ID"
             destinationError.Title = "Destination ID not found"
-            destinationError.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OK_Only
-            destinationError.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.Information
+            destinationError.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OkOnly
+            destinationError.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgInformation
 
             destinationError.ShowDialog()
             Exit Sub
