@@ -220,7 +220,7 @@ Public Class ASA_Imagery
             End If
             MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-VMC.png")
         End If
-        WindArrowImage = Image.FromFile(ASA_Data.ASAAppPath & "\Images\WindArrowSliver.png")
+        WindArrowImage = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\WindArrowSliver.png"))
         Range = 500
 
     End Sub

@@ -204,6 +204,8 @@ Public Class ASA_Paths
         If Not Directory.Exists(ASAAppData) Then
             Directory.CreateDirectory(ASAAppData)
         End If
+        ' The options files are written here on the first start.
+        Directory.CreateDirectory(ASAAppData & "\Options")
         ' delete logs and start a new day of logging
         If System.IO.File.Exists(ASAAppData & "\ASE_Log.txt") Then
             Kill(ASAAppData & "\ASE_Log.txt")
