@@ -30,7 +30,7 @@ Public Class SimConnectEnums
     ' An enum for mapped events
     Public Enum EVENT_ID
         ''' <summary>
-        ''' Numbering starts at 16, so the members below run 17 to 24, with EVENT_FLIGHTLOADED at
+        ''' Numbering starts at 16, so the members below run 17 to 26, with EVENT_FLIGHTLOADED at
         ''' 24.
         ''' </summary>
         EVENT_PAUSED = 16
@@ -42,10 +42,13 @@ Public Class SimConnectEnums
         EVENT_CRASHRESET
         EVENT_SIMSTOP
         EVENT_FLIGHTLOADED
+        EVENT_CRASHED
+        EVENT_FLIGHTPLAN_ACTIVATED
     End Enum
 
     Public Enum GENERAL_EVENTS
-        KEY_REFRESH_SCENERY
+        ' Client event IDs share one space with AIRCRAFT_EVENTS and EVENT_ID, so this starts past both.
+        KEY_REFRESH_SCENERY = 32
     End Enum
 
     Public Enum AIRCRAFT_EVENTS

@@ -226,6 +226,8 @@ Public Class SimConnect_Main
         fsx_simconnect.SubscribeToSystemEvent(EVENT_ID.EVENT_CRASHRESET, "CrashReset") 'informs about new game after married to custom flight
         fsx_simconnect.SubscribeToSystemEvent(EVENT_ID.EVENT_SIMSTOP, "SimStop")
         fsx_simconnect.SubscribeToSystemEvent(EVENT_ID.EVENT_FLIGHTLOADED, "FlightLoaded")
+        fsx_simconnect.SubscribeToSystemEvent(EVENT_ID.EVENT_CRASHED, "Crashed")
+        fsx_simconnect.SubscribeToSystemEvent(EVENT_ID.EVENT_FLIGHTPLAN_ACTIVATED, "FlightPlanActivated")
 
         'start the simconnect session
         mSimconnectBaseData.requestData(fsx_simconnect) 'data requests to start
@@ -535,7 +537,7 @@ Public Class SimConnect_Main
         'we are guaranteed to return data that pertains only to the user's airplane.
         Select Case data.dwRequestID
 
-            Case DATA_REQUESTS.REQUEST_1 'base data
+            Case DATA_REQUESTS.REQUEST_GENERAL 'base data
 
                 Dim dta As SimConnectStructs.Struct1 = Nothing
 
@@ -556,7 +558,7 @@ Public Class SimConnect_Main
 
                 End If
 
-            Case DATA_REQUESTS.REQUEST_2 'instrument data
+            Case DATA_REQUESTS.REQUEST_INSTRUMENTS 'instrument data
 
                 Dim dta As SimConnectStructs.Struct3 = Nothing
                 dta = CType(CType(data.dwData, Object())(0), SimConnectStructs.Struct3)
@@ -568,7 +570,7 @@ Public Class SimConnect_Main
                 mAlt = dta.indicatedAltitude
 
 
-            Case DATA_REQUESTS.REQUEST_3 'environment data
+            Case DATA_REQUESTS.REQUEST_ENVIRONMENT 'environment data
                 Dim dta As SimConnectStructs.Struct5 = Nothing
                 dta = CType(CType(data.dwData, Object())(0), SimConnectStructs.Struct5)
 
@@ -578,7 +580,7 @@ Public Class SimConnect_Main
                 mLong = dta.longitude
 
 
-            Case DATA_REQUESTS.REQUEST_5
+            Case DATA_REQUESTS.REQUEST_COMMS
                 Dim dta As SimConnectStructs.Struct9 = Nothing
                 dta = CType(CType(data.dwData, Object())(0), SimConnectStructs.Struct9)
 
@@ -596,7 +598,7 @@ Public Class SimConnect_Main
 
         Select Case data.dwRequestID
 
-            Case DATA_REQUESTS.REQUEST_LOCAL_AC
+            Case DATA_REQUESTS.REQUEST_AIRCRAFT
                 Dim dta As SimConnectStructs.Struct11 = Nothing
                 dta = CType(CType(data.dwData, Object())(0), SimConnectStructs.Struct11)
 
@@ -924,6 +926,10 @@ Public Class SimConnect_Main
 
 
     Private Sub mSimconnectComms_sendData(ByVal value As String) Handles mSimconnectComms.sendData
+        RaiseEvent sendSimconnectMessage(value)
+    End Sub
+
+    Private Sub mSimconnectWx_sendData(ByVal value As String) Handles mSimconnectWx.sendData
         RaiseEvent sendSimconnectMessage(value)
     End Sub
 End Class

@@ -11,8 +11,8 @@ Public Class SimConnect_Wx_Main
         ' The order of these calls sets the order of values in each reply, which must line up with
         ' the Struct12 fields. Epsilon 0 is passed, and UInt32.MaxValue is SimConnect's unused
         ' datum ID.
-        fsx_simconnect.AddToDataDefinition(SimConnectEnums.DEFINITIONS.Struct12, "AMBIENT WIND VELOCITY", "knots", SIMCONNECT_DATATYPE.FLOAT64, 0.0F, UInt32.MaxValue)
-        fsx_simconnect.AddToDataDefinition(SimConnectEnums.DEFINITIONS.Struct12, "AMBIENT WIND VELOCITY", "degrees", SIMCONNECT_DATATYPE.FLOAT64, 0.0F, UInt32.MaxValue)
+        fsx_simconnect.AddToDataDefinition(SimConnectEnums.DEFINITIONS.Struct12, "AMBIENT WIND DIRECTION", "degrees", SIMCONNECT_DATATYPE.INT32, 0.0F, UInt32.MaxValue)
+        fsx_simconnect.AddToDataDefinition(SimConnectEnums.DEFINITIONS.Struct12, "AMBIENT WIND VELOCITY", "knots", SIMCONNECT_DATATYPE.INT32, 0.0F, UInt32.MaxValue)
 
         ' Without this, the managed wrapper cannot turn replies for this definition into Struct12.
         fsx_simconnect.RegisterDataDefineStruct(Of SimConnectStructs.Struct12)(SimConnectEnums.DEFINITIONS.Struct12)
