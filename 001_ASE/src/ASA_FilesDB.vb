@@ -60,12 +60,12 @@ Public Class ASA_FilesDB
                         Select Case ASA_Data.fsVersion
                             Case "FSX"
                                 If _Process.ProcessName = "fsx" Then
-                                    Dim UtilMsg As New DraroFen_Util_Msg(ASA_Data.autoScaleSize)
+                                    Dim UtilMsg As New HiFi_Util_Msg(ASA_Data.autoScaleSize)
                                     UtilMsg.StartPosition = FormStartPosition.CenterScreen
                                     UtilMsg.Message = "FSX station database files must be modified.  Please close FSX first and press OK to continue."
                                     UtilMsg.Title = "Warning!"
-                                    UtilMsg.ButtonStyle = DraroFen_Util_Msg.eButtonStyle.OK_Only
-                                    UtilMsg.MessageIcon = DraroFen_Util_Msg.eMessageIcon.Warning
+                                    UtilMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                                    UtilMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
                                     Proceed = True
                                     NoGo = True
                                     UtilMsg.ShowDialog()
@@ -75,12 +75,12 @@ Public Class ASA_FilesDB
                                 End If
                             Case "FS9"
                                 If _Process.ProcessName = "fs9" Then
-                                    Dim UtilMsg As New DraroFen_Util_Msg(ASA_Data.autoScaleSize)
+                                    Dim UtilMsg As New HiFi_Util_Msg(ASA_Data.autoScaleSize)
                                     UtilMsg.StartPosition = FormStartPosition.CenterScreen
                                     UtilMsg.Message = "FS9 station database files must be modified.  Please close FS9 first and press OK to continue."
                                     UtilMsg.Title = "Warning!"
-                                    UtilMsg.ButtonStyle = DraroFen_Util_Msg.eButtonStyle.OK_Only
-                                    UtilMsg.MessageIcon = DraroFen_Util_Msg.eMessageIcon.Warning
+                                    UtilMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                                    UtilMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
                                     Proceed = True
                                     NoGo = True
                                     UtilMsg.ShowDialog()
@@ -255,12 +255,12 @@ Public Class ASA_FilesDB
                             Select Case ASA_Data.fsVersion
                                 Case "FSX"
                                     If _Process.ProcessName = "fsx" Then
-                                        Dim UtilMsg As New DraroFen_Util_Msg(ASA_Data.autoScaleSize)
+                                        Dim UtilMsg As New HiFi_Util_Msg(ASA_Data.autoScaleSize)
                                         UtilMsg.StartPosition = FormStartPosition.CenterScreen
                                         UtilMsg.Message = "FSX station database files must be modified.  Please close FSX first and press OK to continue."
                                         UtilMsg.Title = "Warning!"
-                                        UtilMsg.ButtonStyle = DraroFen_Util_Msg.eButtonStyle.OK_Only
-                                        UtilMsg.MessageIcon = DraroFen_Util_Msg.eMessageIcon.Warning
+                                        UtilMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                                        UtilMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
                                         Proceed = True
                                         NoGo = True
                                         UtilMsg.ShowDialog()
@@ -270,12 +270,12 @@ Public Class ASA_FilesDB
                                     End If
                                 Case "FS9"
                                     If _Process.ProcessName = "fs9" Then
-                                        Dim UtilMsg As New DraroFen_Util_Msg(ASA_Data.autoScaleSize)
+                                        Dim UtilMsg As New HiFi_Util_Msg(ASA_Data.autoScaleSize)
                                         UtilMsg.StartPosition = FormStartPosition.CenterScreen
                                         UtilMsg.Message = "FS9 station database files must be modified.  Please close FS9 first and press OK to continue."
                                         UtilMsg.Title = "Warning!"
-                                        UtilMsg.ButtonStyle = DraroFen_Util_Msg.eButtonStyle.OK_Only
-                                        UtilMsg.MessageIcon = DraroFen_Util_Msg.eMessageIcon.Warning
+                                        UtilMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                                        UtilMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
                                         Proceed = True
                                         NoGo = True
                                         UtilMsg.ShowDialog()
@@ -331,12 +331,12 @@ Public Class ASA_FilesDB
                 ' The restart notice appears only if the simulator was found running during the
                 ' wait.
                 If NoGo Then
-                    Dim UtilMsg As New DraroFen_Util_Msg(ASA_Data.autoScaleSize)
+                    Dim UtilMsg As New HiFi_Util_Msg(ASA_Data.autoScaleSize)
                     UtilMsg.StartPosition = FormStartPosition.CenterScreen
                     UtilMsg.Message = IIf(ASA_Data.fsVersion = "FSX", "FSX", "FS9") & " station database files have been modified.  You can now restart " & IIf(ASA_Data.fsVersion = "FSX", "FSX", "FS9") & " at any time!"
                     UtilMsg.Title = "Ok to Restart"
-                    UtilMsg.ButtonStyle = DraroFen_Util_Msg.eButtonStyle.OK_Only
-                    UtilMsg.MessageIcon = DraroFen_Util_Msg.eMessageIcon.Warning
+                    UtilMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                    UtilMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
                     UtilMsg.ShowDialog()
                     UtilMsg.Close()
                     UtilMsg.Dispose()
@@ -378,12 +378,12 @@ Public Class ASA_FilesDB
     ''' </summary>
     Public Shared Sub Save_Weather_File(ByVal wxfile As String)
         If WorldData.Weather.IndexedPointData(104).PointData Is Nothing Then Exit Sub
-        Dim UtilMsg As New DraroFen_Util_Msg(ASA_Data.autoScaleSize)
+        Dim UtilMsg As New HiFi_Util_Msg(ASA_Data.autoScaleSize)
         UtilMsg.StartPosition = FormStartPosition.CenterScreen
         UtilMsg.Message = "Please wait while weather is saved..."
         UtilMsg.Title = "Saving"
-        UtilMsg.ButtonStyle = DraroFen_Util_Msg.eButtonStyle.None
-        UtilMsg.MessageIcon = DraroFen_Util_Msg.eMessageIcon.AniHourglass
+        UtilMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.None
+        UtilMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgProgress
         UtilMsg.ProgressStyle = True
         ' The dialog is modeless. Update and Refresh paint it before the save blocks this thread.
         UtilMsg.Show()

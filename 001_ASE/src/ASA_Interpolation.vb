@@ -437,7 +437,7 @@ Public Class ASA_Interpolation
                         AndAlso (1 - (tempfinal / tempal)) > clamp Then
                     tempfinal = tempal - (tempal * clamp)
                     If 1 - (tempfinal / tempal) > clamp * 2 Then
-                        PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, _
+                        PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, _
                         "Interpolation Notice: " & StationID & " - Max temp viariance in weighted data exceeded, setting layer " & wl.ToString & " to " & tempfinal.ToString("0.000") & " vs. " & (tempcalc / divcount).ToString("0.000"), "ASE_Log.txt", False, True)
                     End If
                 End If
@@ -712,7 +712,7 @@ Public Class ASA_Interpolation
                         Else
                             FinalData.Clouds(cl).TypeCloud = CByte(typedcal)
                             If basedcal < 1 Then
-                                PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "Interpolation Notice: " & StationID & " - negative or null average cloud base altitude detected: " & basedcal.ToString & vbCrLf & "Quadwx: " & quadwx.ToString, "ASE_Log.txt", True, True)
+                                PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Interpolation Notice: " & StationID & " - negative or null average cloud base altitude detected: " & basedcal.ToString & vbCrLf & "Quadwx: " & quadwx.ToString, "ASE_Log.txt", True, True)
 
                             End If
                             FinalData.Clouds(cl).BaseAltitudeFT = basedcal
@@ -795,7 +795,7 @@ Public Class ASA_Interpolation
 
         Catch ex As Exception
 
-            PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "Interpolation Notice: " & StationID & " - defaulted to nearest neighbor", "ASE_Log.txt", False, True)
+            PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Interpolation Notice: " & StationID & " - defaulted to nearest neighbor", "ASE_Log.txt", False, True)
             ' Any failure in the blend returns the nearest-neighbour result. NonSpecific and the
             ' slow pauses are not passed to it.
             Return GetInterpolatedWx(Latitude, Longitude, 0, False, StationID, False, False, True) ' default to nearest neighbor interpolation
@@ -924,7 +924,7 @@ Public Class ASA_Interpolation
                     If wx.Layers Is Nothing = False Then
                         Dim layertothresh As Integer = UBound(wx.Layers)
                         If layertothresh > 11 Then
-                            PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "Maxed layer count for debug trigger...", "ASE_Log.txt", False, True)
+                            PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Maxed layer count for debug trigger...", "ASE_Log.txt", False, True)
                             layertothresh = 11
                         End If
                         ' Layer 0 keeps the surface station's data. Layers 1 and up come from the

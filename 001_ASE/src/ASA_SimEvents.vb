@@ -26,7 +26,7 @@ Public Class ASA_SimEvents
     ''' <param name="msg">Error Message.</param>
     ''' <remarks>mModule, mClass, msg provide the information about the error.</remarks>
     Private Shared Sub mConnect_FSUIPCErr(ByVal mModule As String, ByVal mClass As String, ByVal msg As String) Handles mConnect.FSUIPCErr
-        HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "Error depicting FS9 Weather: Module: " + mModule + " Class: " + mClass + " Error Message: " + msg, "FSUIPC_Error.log", False, True)
+        DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Error depicting FS9 Weather: Module: " + mModule + " Class: " + mClass + " Error Message: " + msg, "FSUIPC_Error.log", False, True)
     End Sub
 
     Private Shared Sub mConnect_LocationChanged() Handles mConnect.LocationChanged
@@ -78,7 +78,7 @@ Public Class ASA_SimEvents
     End Sub
 
     Private Shared Sub mConnect_sendGeneralMessage(ByVal value As String) Handles mConnect.sendGeneralMessage
-        HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "Sim general message:" + value, "ASA_SimConnectionLog.txt", False, True)
+        DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Sim general message:" + value, "ASA_SimConnectionLog.txt", False, True)
     End Sub
 
     Private Shared Sub mConnect_sendInstrumentData(ByVal value As Struct3) Handles mConnect.sendInstrumentData
@@ -98,7 +98,7 @@ Public Class ASA_SimEvents
         If ASA_Data.FS_Connected = mTemp Then Exit Sub
 
         If ASA_Data.FS_Connected Then
-            Call HiFi_Logging.LogMessage(ASA_Data.ASAAppData, ASA_Data.fsVersion & " connection established!", "ASE_Log.txt", True, True)
+            Call DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, ASA_Data.fsVersion & " connection established!", "ASE_Log.txt", True, True)
             If ASA_Data.fsVersion = "FSX" Then
                 'set custom or global live weather mode for FSX
                 Dim mSCModeToCustomLive As New ASA_SCAccess.SCQueueStruct
@@ -110,7 +110,7 @@ Public Class ASA_SimEvents
                 ASA_SCAccess.Add_To_Queue(mSCModeToCustomLive, False)
             End If
         Else
-            Call HiFi_Logging.LogMessage(ASA_Data.ASAAppData, ASA_Data.fsVersion & " connection not established!", "ASE_Log.txt", True, True)
+            Call DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, ASA_Data.fsVersion & " connection not established!", "ASE_Log.txt", True, True)
             ' Thermal flags are cleared on disconnect so they are generated again after
             ' reconnecting.
             ASA_Effects.ResetThermalGeneratedFlags()

@@ -1,4 +1,4 @@
-Imports PeldaTo.HiFi_Logging
+Imports PeldaTo.DraroFen_Logging
 Imports WorldData
 Imports WorldData.Weather
 Imports WorldData.Weather.WindLayerType

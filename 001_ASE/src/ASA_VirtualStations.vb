@@ -92,7 +92,7 @@ Public Class ASA_VirtualStations
             End If
 
         Catch ex As Exception
-            HiFi_Logging.LogMessage(ASAAppData, "Could not generate dynamic station: " & ex.Message, "ASE_Log.txt", False, True)
+            DraroFen_Logging.LogMessage(ASAAppData, "Could not generate dynamic station: " & ex.Message, "ASE_Log.txt", False, True)
         End Try
     End Sub
 
@@ -206,7 +206,7 @@ Public Class ASA_VirtualStations
                 indloc2 = indloc2 + 1
             Loop
         Catch ex As Exception
-            HiFi_Logging.LogMessage(ASAAppData, "Problem adding virtual route extra station: " & ex.Message, "ASE_Log.txt", False, True)
+            DraroFen_Logging.LogMessage(ASAAppData, "Problem adding virtual route extra station: " & ex.Message, "ASE_Log.txt", False, True)
         End Try
     End Sub
 
@@ -356,7 +356,7 @@ Public Class ASA_VirtualStations
                 currentLat = currentLat - gridSpacing
             Loop
         Catch ex As Exception
-            HiFi_Logging.LogMessage(ASAAppData, "Problem adding a virtual gap station: " & ex.Message, "ASE_Log.txt", False, True)
+            DraroFen_Logging.LogMessage(ASAAppData, "Problem adding a virtual gap station: " & ex.Message, "ASE_Log.txt", False, True)
         End Try
     End Sub
 
@@ -410,7 +410,7 @@ Public Class ASA_VirtualStations
                 i = i + 1
             Loop
         Catch ex As Exception
-            HiFi_Logging.LogMessage(ASAAppData, "Problem adding hurricanes: " & ex.Message, "ASE_Log.txt", False, True)
+            DraroFen_Logging.LogMessage(ASAAppData, "Problem adding hurricanes: " & ex.Message, "ASE_Log.txt", False, True)
         End Try
     End Sub
 End Class

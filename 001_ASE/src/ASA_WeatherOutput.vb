@@ -102,7 +102,7 @@ Public Class ASA_WeatherOutput
                 End If
             End If
             If createdstation = False Then
-                HiFi_Logging.LogMessage(ASAAppData, "Sent String: " & WriteWx.SourceStrings.METAR, "ASE_Log.txt", False, True)
+                DraroFen_Logging.LogMessage(ASAAppData, "Sent String: " & WriteWx.SourceStrings.METAR, "ASE_Log.txt", False, True)
 
                 Dim scQ As New ASA_SCAccess.SCQueueStruct
 
@@ -136,7 +136,7 @@ Public Class ASA_WeatherOutput
                 scQ.IntData1 = Station.ElevationM
                 scQ.IntData2 = seconds
                 If seconds = 0 Then
-                    HiFi_Logging.LogMessage(ASAAppData, "Sending Seconds Zero Write...", "ASE_Log.txt", False, True)
+                    DraroFen_Logging.LogMessage(ASAAppData, "Sending Seconds Zero Write...", "ASE_Log.txt", False, True)
                 End If
                 scQ.IntData3 = CInt(ASAOptions("MaximumUpperVisibilitySM"))
                 scQ.IntData4 = CInt(FS_Altitude)
@@ -153,7 +153,7 @@ Public Class ASA_WeatherOutput
 
             End If
         Catch ex As Exception
-            HiFi_Logging.LogMessage(ASAAppData, "Simconnect Error - Cannot send data: " & ex.Message, "ASE_Log.txt", False, True)
+            DraroFen_Logging.LogMessage(ASAAppData, "Simconnect Error - Cannot send data: " & ex.Message, "ASE_Log.txt", False, True)
             ' On failure the connection is closed and ResetWriteFlag is raised. The write time
             ' below is left unchanged.
             If mConnect IsNot Nothing Then mConnect.FSClose()
@@ -228,7 +228,7 @@ Public Class ASA_WeatherOutput
                 histWx(0) = WxStruct
             End If
         Catch ex As Exception
-            HiFi_Logging.LogMessage(ASAAppData, "StoreFS9History Error: " & ex.Message, "ASE_Log.txt", False, True)
+            DraroFen_Logging.LogMessage(ASAAppData, "StoreFS9History Error: " & ex.Message, "ASE_Log.txt", False, True)
         End Try
     End Sub
 
@@ -255,7 +255,7 @@ Public Class ASA_WeatherOutput
                 Next
             End If
         Catch ex As Exception
-            HiFi_Logging.LogMessage(ASAAppData, "GetFS9History Error: " & ex.Message, "ASE_Log.txt", False, True)
+            DraroFen_Logging.LogMessage(ASAAppData, "GetFS9History Error: " & ex.Message, "ASE_Log.txt", False, True)
         End Try
         Return returnStruct
     End Function

@@ -277,8 +277,8 @@ Public Class Download_Control
             msg.StartPosition = FormStartPosition.CenterScreen
             msg.Message = "You must select a date/time between January 1, 2007 and now.  Please try again."
             msg.Title = "Invalid Date/Time selected"
-            msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Okay
-            msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Warning
+            msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+            msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
             msg.ShowDialog()
             msg.Close()
             msg.Dispose()
@@ -313,7 +313,7 @@ Public Class Download_Control
         mymsg.Message = "Downloading, decrypting and storing.  This can take up to 2 minutes per date/time.  Please wait..."
         mymsg.Title = "Please Wait"
         mymsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.None
-        mymsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Wait
+        mymsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgProgress
         mymsg.Show()
         ' The timer checks DLComplete every 500 ms and closes the wait message on the UI thread.
         Timer1.Enabled = True
@@ -377,8 +377,8 @@ Public Class Download_Control
         msg2.StartPosition = FormStartPosition.CenterScreen
         msg2.Message = "Your historical offline file(s) has/have been download and saved, and the weather system will now refresh with the new data..."
         msg2.Title = "Historical Date/Time Activated"
-        msg2.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Okay
-        msg2.MessageIcon = HiFi_Util_Msg.eMessageIcon.Info
+        msg2.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+        msg2.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
         msg2.ShowDialog()
         msg2.Close()
         msg2.Dispose()
@@ -486,8 +486,8 @@ Public Class Download_Control
             msg.StartPosition = FormStartPosition.CenterScreen
             msg.Message = "You must select a date/time between January 1, 2007 and now.  Please try again."
             msg.Title = "Invalid Date/Time selected"
-            msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Okay
-            msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Warning
+            msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+            msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
             msg.ShowDialog()
             msg.Close()
             msg.Dispose()
@@ -505,8 +505,8 @@ Public Class Download_Control
         msg2.StartPosition = FormStartPosition.CenterScreen
         msg2.Message = "Your historical date/time has been activated, and the weather system will now refresh with the new data..."
         msg2.Title = "Historical Date/Time Activated"
-        msg2.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Okay
-        msg2.MessageIcon = HiFi_Util_Msg.eMessageIcon.Info
+        msg2.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+        msg2.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
         msg2.ShowDialog()
         msg2.Close()
         msg2.Dispose()

@@ -418,8 +418,8 @@ Public Class ExtendedIntegration
             mNot_Installed_Msg.StartPosition = FormStartPosition.CenterScreen
             mNot_Installed_Msg.Message = "XG was not located on this system, which is required for this feature.  For more information about XG please see http://www.wxaddons.example."
             mNot_Installed_Msg.Title = "XGraphics was not found"
-            mNot_Installed_Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OK
-            mNot_Installed_Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Stop
+            mNot_Installed_Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+            mNot_Installed_Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
             mNot_Installed_Msg.ShowDialog()
             mNot_Installed_Msg.Close()
         End If
@@ -429,8 +429,8 @@ Public Class ExtendedIntegration
             mNot_Installed_Msg.StartPosition = FormStartPosition.CenterScreen
             mNot_Installed_Msg.Message = "ASG was not located on this system, which is required for this feature.  For more information about ASG (Part of ASv6.5), please see http://www.wxaddons.example."
             mNot_Installed_Msg.Title = "ActiveSky Graphics was not found"
-            mNot_Installed_Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OK
-            mNot_Installed_Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Stop
+            mNot_Installed_Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+            mNot_Installed_Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
             mNot_Installed_Msg.ShowDialog()
             mNot_Installed_Msg.Close()
         End If
@@ -471,8 +471,8 @@ Public Class ExtendedIntegration
                             mWrongver_msg.StartPosition = FormStartPosition.CenterScreen
                             mWrongver_msg.Message = "You must upgrade your XG version to SP4 (B301) before this feature will operate.  Please visit http://www.wxaddons.example/support.php for the free upgrade download to XG SP4."
                             mWrongver_msg.Title = "Wrong XG Version"
-                            mWrongver_msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OK
-                            mWrongver_msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Stop
+                            mWrongver_msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                            mWrongver_msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
                             mWrongver_msg.ShowDialog()
                             mWrongver_msg.Close()
                             Return
@@ -486,8 +486,8 @@ Public Class ExtendedIntegration
                     mXGCheckerr_msg.StartPosition = FormStartPosition.CenterScreen
                     mXGCheckerr_msg.Message = "Please make sure XG is installed and working properly."
                     mXGCheckerr_msg.Title = "Problem accessing XG."
-                    mXGCheckerr_msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OK
-                    mXGCheckerr_msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Stop
+                    mXGCheckerr_msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                    mXGCheckerr_msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
                     mXGCheckerr_msg.ShowDialog()
                     mXGCheckerr_msg.Close()
                     Return
@@ -520,8 +520,8 @@ Public Class ExtendedIntegration
                             nf_Msg.StartPosition = FormStartPosition.CenterScreen
                             nf_Msg.Message = "Your ""Keep ASG Running on Auto Submit"" option in ASG needs to be turned OFF in order for this feature to work.  Please change the ASG option and try again."
                             nf_Msg.Title = "ASG Option Incorrect"
-                            nf_Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OK
-                            nf_Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Stop
+                            nf_Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                            nf_Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
                             nf_Msg.ShowDialog()
                             nf_Msg.Close()
                             FileClose(mFileN)
@@ -544,8 +544,8 @@ Public Class ExtendedIntegration
         StatMessage.StartPosition = FormStartPosition.CenterScreen
         StatMessage.Message = "Processing your sets.. please wait, this will take approximately " & txt_NumberofSets.Text & " minutes..."
         StatMessage.Title = "Processing..."
-        StatMessage.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Progress
-        StatMessage.MessageIcon = HiFi_Util_Msg.eMessageIcon.Info
+        StatMessage.ButtonStyle = HiFi_Util_Msg.eButtonStyle.None
+        StatMessage.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
         StatMessage.Show()
         StatMessage.Refresh()
 
@@ -643,7 +643,7 @@ Public Class ExtendedIntegration
                 StatMessage.Message = "Your set(s) were successfully created!"
                 StatMessage.Title = "Processing Complete!"
                 StatMessage.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OKOnly
-                StatMessage.MessageIcon = HiFi_Util_Msg.eMessageIcon.Information
+                StatMessage.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
                 StatMessage.ShowDialog()
                 StatMessage.Close()
                 Me.Close()
@@ -669,7 +669,7 @@ Public Class ExtendedIntegration
             StatMessage.Message = "There was a problem during processing.  Please make sure your graphics add-on is installed and configured properly, with any 'close after auto-submit' options DISABLED, then try again."
             StatMessage.Title = "Error"
             StatMessage.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OKOnly
-            StatMessage.MessageIcon = HiFi_Util_Msg.eMessageIcon.Error_
+            StatMessage.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
             StatMessage.ShowDialog()
             StatMessage.Close()
             Timer1.Enabled = False

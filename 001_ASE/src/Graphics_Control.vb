@@ -36,7 +36,7 @@ Public Class Graphics_Control
         LoadTreeview()
 
         ' Read the installed snapshot label for this version from the config file
-        curInstalledCapture = PeldaTo.HiFi_INIFile.ReadIni(configFile, strSection, installedCaptureLabel, False, Nothing, Nothing)
+        curInstalledCapture = PeldaTo.DraroFen_INIFile.ReadIni(configFile, strSection, installedCaptureLabel, False, Nothing, Nothing)
         If (curInstalledCapture Is Nothing) Then
             ' Empty item, do nothing
         Else
@@ -166,7 +166,7 @@ Public Class Graphics_Control
 
                             ' A snapshot appears only under the category whose name equals its
                             ' WxInf value exactly; other values show nowhere in the tree.
-                            If ((PeldaTo.HiFi_INIFile.ReadIni(diCapture.FullName & "\snapshot.cfg", "Snapshot Config", "WxInf", False, Nothing, Nothing) = directoryList(cntIndex))) Then
+                            If ((PeldaTo.DraroFen_INIFile.ReadIni(diCapture.FullName & "\snapshot.cfg", "Snapshot Config", "WxInf", False, Nothing, Nothing) = directoryList(cntIndex))) Then
                                 r = r + 1
 
                                 ' Now add the snapshot to the correct category
@@ -328,8 +328,8 @@ Public Class Graphics_Control
 
             ' Load the screenshot if available
             LoadScreenshot(selectedCapturePath & "\screenshot.bmp")
-            currAutoSelect = PeldaTo.HiFi_INIFile.ReadIni(selectedCapturePath & "\snapshot.cfg", "Snapshot Config", "WxInfAutoSelect", False, Nothing, Nothing)
-            currWxInf = PeldaTo.HiFi_INIFile.ReadIni(selectedCapturePath & "\snapshot.cfg", "Snapshot Config", "WxInf", False, Nothing, Nothing)
+            currAutoSelect = PeldaTo.DraroFen_INIFile.ReadIni(selectedCapturePath & "\snapshot.cfg", "Snapshot Config", "WxInfAutoSelect", False, Nothing, Nothing)
+            currWxInf = PeldaTo.DraroFen_INIFile.ReadIni(selectedCapturePath & "\snapshot.cfg", "Snapshot Config", "WxInf", False, Nothing, Nothing)
 
             btn_install_capture.Enabled = True
             If ((Not curInstalledCapture Is Nothing)) Then
@@ -379,7 +379,7 @@ Public Class Graphics_Control
             captureParms(0) = "[Snapshot Config]"
             captureParms(1) = "WxInf=" & currWxInfHeader
             captureParms(2) = "WxInfAutoSelect=" & currAutoSelect.ToString
-            PeldaTo.HiFi_INIFile.WriteIni(captureCfg, captureParms)
+            PeldaTo.DraroFen_INIFile.WriteIni(captureCfg, captureParms)
 
             ' Load the screen
             LoadGraphicsControl()
@@ -401,7 +401,7 @@ Public Class Graphics_Control
             captureParms(0) = "[Snapshot Config]"
             captureParms(1) = "WxInf=" & currWxInf
             captureParms(2) = "WxInfAutoSelect=" & currAutoSelect.ToString
-            PeldaTo.HiFi_INIFile.WriteIni(captureCfg, captureParms)
+            PeldaTo.DraroFen_INIFile.WriteIni(captureCfg, captureParms)
 
         End If
 

@@ -23,6 +23,10 @@ Public Class LegendsForm
     End Sub
 
 
+    Private Sub LegendsForm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mouse_offset = New Point(-e.X, -e.Y)
+    End Sub
+
     Private Sub LegendsForm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         ' Setting Y to -100 makes -mouse_offset.Y equal 100, so dragging stops until the offset is
         ' set again.

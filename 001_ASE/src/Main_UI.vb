@@ -1,4 +1,4 @@
-Imports PeldaTo.HiFi_Logging
+Imports PeldaTo.DraroFen_Logging
 Imports System.Threading
 Public Class Main_UI
     Inherits System.Windows.Forms.Form
@@ -61,6 +61,10 @@ Public Class Main_UI
         AddHandler Me.MouseDown, AddressOf Main_UI_MouseDown
     End Sub
 
+    Private Sub Main_UI_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ' The offset from the cursor to the form's corner; MouseMove drags by it.
+        mouse_offset = New Point(-e.X, -e.Y)
+    End Sub
     Private Sub Main_UI_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         mouse_offset.Y = -100
     End Sub
@@ -274,7 +278,7 @@ Public Class Main_UI
                         newMsg.ButtonStyle = 1
                         newMsg.MessageIcon = 1
                         newMsg.ShowDialog()
-                        If newMsg.ButtonDialogResult <> PeldaTo.HiFi_Util_Msg.eResult.Yes Then
+                        If newMsg.ButtonDialogResult <> PeldaTo.HiFi_Util_Msg.eResult.OK Then
                             'they chose not to.
                             If Not (newMsg.IsDisposed) Then
                                 newMsg.Close()
@@ -763,3 +767,18 @@ Public Class Main_UI
 
     End Sub
 End Class
+''' <summary>
+''' The screen indexes that LoadControls, HideControls and EnableButtons take.
+''' </summary>
+Public Enum EnumStates
+    Main = 0
+    Reports = 1
+    Map = 2
+    Briefing = 3
+    WxConfig = 4
+    WxFinder = 5
+    Options = 6
+    Download = 7
+    Sigmet = 8
+    Graphics = 9
+End Enum

@@ -418,8 +418,8 @@ Public Class NewCloudLayer
                              "without saving this layer"
 
             frmMsg.Title = "Missing Values"
-            frmMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.eOK
-            frmMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.eHandStop
+            frmMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+            frmMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
             frmMsg.ShowDialog()
 
             If frmMsg.DialogResult = Windows.Forms.DialogResult.OK Then

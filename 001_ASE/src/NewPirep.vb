@@ -56,8 +56,8 @@ Public Class NewPirep
         msg.StartPosition = FormStartPosition.CenterScreen
         msg.Message = "Uploading Pirep to ASE DataNetX Network..."
         msg.Title = "Please Wait"
-        msg.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.NoButtons
-        msg.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.Wait
+        msg.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.None
+        msg.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgProgress
         ' Shown modeless and repainted by hand, because the retry loop below blocks the message
         ' loop and the notice would otherwise never draw.
         msg.Show()
@@ -111,8 +111,8 @@ Public Class NewPirep
             gmsg.StartPosition = FormStartPosition.CenterScreen
             gmsg.Message = "Your Pirep has been accepted and is now online!  Thanks for your report!"
             gmsg.Title = "Pirep Accepted"
-            gmsg.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.oneButtonOK
-            gmsg.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.Email
+            gmsg.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OkOnly
+            gmsg.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgInformation
             gmsg.ShowDialog()
             gmsg.Close()
             gmsg.Dispose()
@@ -123,8 +123,8 @@ Public Class NewPirep
             bmsg.StartPosition = FormStartPosition.CenterScreen
             bmsg.Message = "Your Pirep was not submitted due to network problems.  Please try again later."
             bmsg.Title = "Pirep Submit Error"
-            bmsg.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.oneButtonOK
-            bmsg.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.Error
+            bmsg.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OkOnly
+            bmsg.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgError
             bmsg.ShowDialog()
             bmsg.Close()
             bmsg.Dispose()

@@ -4,7 +4,7 @@ Imports WorldData.World_Objects
 Imports HiFiSimControls.HiFiButton
 Imports PeldaTo
 Imports System.Delegate
-Imports ASE.ASE_Data
+Imports ASE.ASA_Data
 
 Public Class NewWindLayer
 
@@ -264,8 +264,8 @@ Public Class NewWindLayer
                         "all fields are populated and the values are correct " & _
                         "or select cancel to continue without saving this layer"
             msg.Title = "Missing Values"
-            msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OK
-            msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Info_Blue
+            msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+            msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
             msg.ShowDialog()
 
             ' The dialog stays open whichever way the message closes, so the user can correct the

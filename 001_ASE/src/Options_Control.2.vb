@@ -94,7 +94,7 @@ Partial Public Class Options_Control
                 Cursor = Cursors.Default
                 mMainUI.lbl_debug.Text = ""
                 mMainUI.lbl_debug.Refresh()
-                Call HiFi_Logging.LogMessage(ASAAppData, "We cannot locate the version of Flight Simulator you are trying to select.  ASE will continue to use the currently selected version.", "ASE_Log.txt", True, True)
+                Call DraroFen_Logging.LogMessage(ASAAppData, "We cannot locate the version of Flight Simulator you are trying to select.  ASE will continue to use the currently selected version.", "ASE_Log.txt", True, True)
             End If
         End If
 
@@ -172,15 +172,15 @@ Partial Public Class Options_Control
         ASAOptions.LoadOptions()
         Update_Form()
 
-        Call HiFi_Logging.LogMessage(ASAAppData, currOptionsFile + " Options Loaded!", "ASE_Log.txt", True, True)
+        Call DraroFen_Logging.LogMessage(ASAAppData, currOptionsFile + " Options Loaded!", "ASE_Log.txt", True, True)
         SaveOptions()
 
         Dim message As New HiFi_Util_Msg(autoScaleSize)
         message.StartPosition = FormStartPosition.CenterScreen
         message.Message = currOptionsFile + " file has been loaded into Active Sky Evolution"
         message.Title = "Options Loaded"
-        message.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OK
-        message.MessageIcon = HiFi_Util_Msg.eMessageIcon.Information
+        message.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+        message.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
         message.TextboxRequired = False
         message.ShowDialog()
         message.Close()
@@ -222,8 +222,8 @@ Partial Public Class Options_Control
         message.StartPosition = FormStartPosition.CenterScreen
         message.Message = "Please enter a name for this options file"
         message.Title = "Options Filename"
-        message.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OK_Cancel
-        message.MessageIcon = HiFi_Util_Msg.eMessageIcon.Information
+        message.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkCancel
+        message.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
         message.TextboxRequired = True
         message.ShowDialog()
 
@@ -259,14 +259,14 @@ Partial Public Class Options_Control
                 ExistsMsg.StartPosition = FormStartPosition.CenterScreen
                 ExistsMsg.Message = "The entered filename is in use!  Do you wish to overwrite the current file"
                 ExistsMsg.Title = "Filename In Use!"
-                ExistsMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Yes_No
-                ExistsMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Warning
+                ExistsMsg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.YesNo
+                ExistsMsg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
                 ExistsMsg.TextboxRequired = False
                 ExistsMsg.ShowDialog()
 
                 ' Yes continues and overwrites the existing profile of the same name; No leaves
                 ' without saving.
-                If ExistsMsg.ButtonDialogResult = HiFi_Util_Msg.eResult.Yes Then
+                If ExistsMsg.ButtonDialogResult = HiFi_Util_Msg.eResult.OK Then
                     ExistsMsg.Close()
                     ExistsMsg.Dispose()
                 Else
@@ -512,14 +512,14 @@ Partial Public Class Options_Control
             Msg.StartPosition = FormStartPosition.CenterScreen
             Msg.Message = "Are you sure that you wish to delete the options file '" + selectedFile + "'?  This action cannot be undone!"
             Msg.Title = "Confirm Delete!"
-            Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Yes_No
-            Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Question
+            Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.YesNo
+            Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgQuestion
             Msg.TextboxRequired = False
             Msg.ShowDialog()
 
             ' The file is deleted only on Yes, and the profile list is then refilled. The dialog
             ' is disposed on both paths.
-            If Msg.ButtonDialogResult = HiFi_Util_Msg.eResult.Yes Then
+            If Msg.ButtonDialogResult = HiFi_Util_Msg.eResult.OK Then
                 Kill(ASAAppData + "\Options\" + selectedFile + ".cfg")
                 PopOptionsFiles()
                 Msg.Close()
@@ -691,11 +691,11 @@ Partial Public Class Options_Control
             Msg.StartPosition = FormStartPosition.CenterScreen
             Msg.Message = "Do you wish to download a fresh " + selectedEditFile + " from the server?  If you select no then we will reload data from the current data file."
             Msg.Title = "Download fresh " + selectedEditFile + "?"
-            Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Yes_No
-            Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.Question
+            Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.YesNo
+            Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgQuestion
             Msg.ShowDialog()
 
-            If Msg.ButtonDialogResult = HiFi_Util_Msg.eResult.Yes Then
+            If Msg.ButtonDialogResult = HiFi_Util_Msg.eResult.OK Then
                 'Yes
                 DownloadDataFileFromServer(True, selectedEditFile, False)
             Else

@@ -24,8 +24,8 @@ Partial Public Class Options_Control
                                     "You may need to restart FSX to have this new texture depicted.  " & _
                                     "The use of Fog Layer Generation is highly recommended in order to depict a realistic surface-limited visibility when viewed from above."
                 msg_box.Title = "FSX Haze Layer Disabled"
-                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Ok
-                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
+                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgNone
                 msg_box.ShowDialog()
                 msg_box.Close()
             ElseIf ASA_Data.fsVersion = "FSX" Then
@@ -36,8 +36,8 @@ Partial Public Class Options_Control
                                     "check this option again.  You may need to restart FSX to have " & _
                                     "this new texture depicted."
                 msg_box.Title = "FSX Haze Layer Enabled"
-                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Ok
-                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
+                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgNone
                 msg_box.ShowDialog()
                 msg_box.Close()
             End If
@@ -49,8 +49,8 @@ Partial Public Class Options_Control
                 msg_box.Message = "You have disabled the haze layer, but have visibility graduation and smoothing disabled.  This will result in quickly-changing visibility " & _
                     "from clear to foggy conditions.  We recommend using Visibility Graudation and Smoothing when the Haze Layer is Disabled."
                 msg_box.Title = "Visibility Graduation is Disabled"
-                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Ok
-                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
+                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgNone
                 msg_box.ShowDialog()
                 msg_box.Close()
             End If
@@ -70,8 +70,8 @@ Partial Public Class Options_Control
                 msg_box.Message = "To enable direct wind control and smoothing, Global Weather Mode has been enabled.  To disable " & _
                     "these modes, uncheck the Direct Wind Control option."
                 msg_box.Title = "FSX Global Weather Mode Enabled"
-                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Ok
-                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
+                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgNone
                 msg_box.ShowDialog()
                 msg_box.Close()
             End If
@@ -87,8 +87,8 @@ Partial Public Class Options_Control
             msg_box.Message = "You have disabled the haze layer, but have visibility graduation and smoothing disabled.  This will result in quickly-changing visibility " & _
                 "from clear to foggy conditions.  We recommend using Visibility Graudation and Smoothing when the Haze Layer is Disabled."
             msg_box.Title = "Visibility Graduation is Disabled"
-            msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Ok
-            msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
+            msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+            msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgNone
             msg_box.ShowDialog()
             msg_box.Close()
         End If
@@ -141,8 +141,8 @@ Partial Public Class Options_Control
                 msg_box.StartPosition = FormStartPosition.CenterScreen
                 msg_box.Message = "To enable Visibility Graduation and Smoothing, Direct Wind Control and Global Mode will also be enabled."
                 msg_box.Title = "Direct Wind Control and Global Mode Needed"
-                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.Ok
-                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.None
+                msg_box.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                msg_box.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgNone
                 msg_box.ShowDialog()
                 msg_box.Close()
                 ' Setting Checked raises the wind control handler. That handler sets global mode,

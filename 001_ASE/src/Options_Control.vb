@@ -4,7 +4,7 @@ Imports PeldaTo
 Imports WorldData
 Imports Microsoft.VisualBasic.FileIO
 Imports Microsoft.Win32
-Imports DraroFenSimControls
+Imports HiFiSimControls
 Imports System.Xml.XPath
 Imports System.Data.OleDb
 Imports System.ComponentModel

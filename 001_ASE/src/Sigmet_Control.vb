@@ -136,8 +136,8 @@ Public Class Sigmet_Control
                 If varData(tI).StartsWith("(") Then
                     blnvisited = False
                     postionArray = varData(tI).Split("/"c)
-                    newlat = CSng(PeldaTo.HiFi_String_Methods.removeCharactor(postionArray(0), "("))
-                    newlong = CSng(PeldaTo.HiFi_String_Methods.removeCharactor(postionArray(1), ")"))
+                    newlat = CSng(PeldaTo.DraroFen_String_Methods.removeCharactor(postionArray(0), "("))
+                    newlong = CSng(PeldaTo.DraroFen_String_Methods.removeCharactor(postionArray(1), ")"))
 
                     If structBounderies Is Nothing Then
                     Else
@@ -190,8 +190,8 @@ Public Class Sigmet_Control
         ASA_Data.ASAMapImage.RefLat = centerLat
         ASA_Data.ASAMapImage.RefLon = centerLong
         ASA_Data.mMap.chk_METREPs.Checked = True
-        ASA_Engine.HideControls(enumMenu.Map)
-        ASA_Data.mMainUI.EnableButtons(enumMenu.Map)
+        ASA_Engine.HideControls(EnumStates.Map)
+        ASA_Data.mMainUI.EnableButtons(EnumStates.Map)
 
 
     End Sub
@@ -213,8 +213,8 @@ Public Class Sigmet_Control
         ASA_Data.ASAMapImage.RefLat = tmpLat
         ASA_Data.ASAMapImage.RefLon = tmpLon
         ASA_Data.mMap.chk_METREPs.Checked = True
-        ASA_Engine.HideControls(enumMenu.Map)
-        ASA_Data.mMainUI.EnableButtons(enumMenu.Map)
+        ASA_Engine.HideControls(EnumStates.Map)
+        ASA_Data.mMainUI.EnableButtons(EnumStates.Map)
 
     End Sub
 
@@ -274,8 +274,8 @@ Public Class Sigmet_Control
             Errorbox.StartPosition = FormStartPosition.CenterScreen
             Errorbox.Message = "You must be online using real-time data and connected to FS in order to make a Pilot Report!  Please try again."
             Errorbox.Title = "Not live"
-            Errorbox.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OK
-            Errorbox.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.Info
+            Errorbox.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OkOnly
+            Errorbox.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgInformation
             Errorbox.ShowDialog()
             ' A form shown with ShowDialog is only hidden when it closes, so it still has to be
             ' disposed.

@@ -739,7 +739,7 @@ Partial Public Class Wx_Config_Control
                 Next z
                 ' runTimeNow is taken before the loop, so LastUpdate records when the global apply
                 ' started.
-                LastUpdate = runTimeNow
+                WorldData.Weather.LastUpdate = runTimeNow
                 lbl_globalprogress.Text = "Process Complete"
             End If
         End If
@@ -766,8 +766,8 @@ Partial Public Class Wx_Config_Control
         UserOverride = True
         msgBox.Message = "Your newly configured weather conditions have been applied.  Automatic downloads have been disabled"
         msgBox.Title = "Weather Applied"
-        msgBox.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OK
-        msgBox.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.Info_Icon
+        msgBox.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OkOnly
+        msgBox.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgInformation
         msgBox.ShowDialog()
         Exit Sub
     End Sub

@@ -88,7 +88,7 @@ Partial Public Class Wx_Config_Control
         btn_Summary.Enabled = True
 
         'Log our action
-        PeldaTo.HiFi_Logging.LogMessage(ASA_Data.ASAAppData, "Custom weather settings applied...", "ASE_Log.txt", False, True)
+        PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Custom weather settings applied...", "ASE_Log.txt", False, True)
 
     End Sub
 

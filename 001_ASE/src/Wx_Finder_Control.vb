@@ -344,8 +344,8 @@ Public Class Wx_Finder_Control
                     ASA_Engine.LoadMapControl(False)
                     ASA_Data.mMap.txt_seek_station.Text = ASA_Data.SeekStation
                     ASA_Data.mMap.Refresh_Map()
-                    ASA_Engine.HideControls(eControlNames.ctlMap)
-                    ASA_Data.mMainUI.EnableButtons(eButtonNames.btn_Map)
+                    ASA_Engine.HideControls(EnumStates.Map)
+                    ASA_Data.mMainUI.EnableButtons(EnumStates.Map)
                 End If
             End If
         End If
