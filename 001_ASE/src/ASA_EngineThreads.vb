@@ -18,6 +18,9 @@ Partial Public Class ASA_Engine
     End Sub
 
     Public Shared Sub Start_DownloadThread()
+        dlt = New Threading.Thread(AddressOf ASA_WxDownload.DownloadThreadCode)
+        dlt.IsBackground = True
+        dlt.Start()
     End Sub
 
     Public Shared Sub Start_SynRandThread()

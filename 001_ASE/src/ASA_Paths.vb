@@ -93,6 +93,7 @@ Public Class ASA_Paths
             PrintLine(opsfile, "VATSIMDownloads=False")
             PrintLine(opsfile, "AutomaticDownloadInterval=10")
             PrintLine(opsfile, "AutomaticDownloads=True")
+            PrintLine(opsfile, "WeatherServerURL=http://127.0.0.1:8411/")
             PrintLine(opsfile, "CAVOKCloudGenerationPercent=50")
             PrintLine(opsfile, "NoDataCloudGenerationPercent=50")
             PrintLine(opsfile, "CirrusCloudGenerationPercent=50")
