@@ -2,9 +2,24 @@
 ''' Run by Main_UI's background loop every 10 seconds once the engine is started.
 ''' </summary>
 Public Class ASA_UpdateProcs
+    ''' <summary>
+    ''' Tries the simulator again while it is not connected, so ASE connects once it is started.
+    ''' </summary>
     Public Shared Sub Attempt_SimConnect_Connection()
+        If ASA_SimEvents.mConnect Is Nothing Or ASA_Data.FS_Connected Then Exit Sub
+        Try
+            ASA_SimEvents.mConnect.FSConnect(Not ASA_Data.bASASwitchtoGlobal, False, True, ASA_Data.ForceSimConnectSP1Mode)
+        Catch ex As Exception
+            DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Simulator connection attempt failed: " & ex.Message, "ASA_SimConnectionLog.txt", False, True)
+        End Try
     End Sub
 
+    ''' <summary>
+    ''' The stations around the aircraft, within the scan range, and the closest one.
+    ''' </summary>
     Public Shared Sub Update_ClosestStation()
+        If ASA_Data.FS_Connected = False Then Exit Sub
+        Dim scan As WorldData.Station.ClosestStationStruct = WorldData.Station.ScanClosestStations(CSng(ASA_Data.FS_Latitude), CSng(ASA_Data.FS_Longitude), ASA_Data.ForcedScanRange)
+        If scan.Closest.ICAOID IsNot Nothing Then WorldData.Station.ClosestStations = scan
     End Sub
 End Class

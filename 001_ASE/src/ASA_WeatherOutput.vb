@@ -11,9 +11,10 @@ Public Class ASA_WeatherOutput
     Public Shared histWx() As Weather.WeatherType
     ''' <summary>
     ''' Builds the weather for one station and queues it for writing. On FS9 with local suppression,
-    ''' stations within range keep their stored weather instead of fresh interpolation.
+    ''' stations within range keep their stored weather instead of fresh interpolation. AtAircraft
+    ''' writes the weather interpolated at the aircraft under the station's ID.
     ''' </summary>
-    Public Shared Sub SendStation(ByVal stationID As String, ByVal seconds As Integer, Optional ByVal SendGlobal As Boolean = False, Optional ByVal OverrideGlobal As Boolean = False)
+    Public Shared Sub SendStation(ByVal stationID As String, ByVal seconds As Integer, Optional ByVal SendGlobal As Boolean = False, Optional ByVal OverrideGlobal As Boolean = False, Optional ByVal AtAircraft As Boolean = False)
         Dim bActivestationPresent As Boolean = False
         If FS_Connected = False Then Exit Sub
         ' Nothing is sent until bucket 104 of IndexedPointData is loaded.
@@ -57,7 +58,10 @@ Public Class ASA_WeatherOutput
         End If
 
 
-        If bLocalSuppression = True Then
+        If AtAircraft Then
+            WriteWx = ASA_Interpolation.NewGetInterpolatedWx(aclat, aclon, Nothing, False, True)
+            WriteWx.ICAOID = Station.ICAOID
+        ElseIf bLocalSuppression = True Then
             WriteWx = GetFS9History(Station.ICAOID)
             ' A station with no stored history falls back to fresh interpolation even while
             ' suppressed.
