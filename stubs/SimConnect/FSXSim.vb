@@ -25,6 +25,13 @@ Public NotInheritable Class FSXSim
     ''' <summary>Text shown on the simulator screen, and the key events carried out, in order.</summary>
     Public Shared ReadOnly TextShown As New List(Of String)
     Public Shared ReadOnly EventsDone As New List(Of String)
+    ''' <summary>System events the simulator fired, in order: name, data, file name (Nothing for a plain event).</summary>
+    Public Shared ReadOnly SystemEvents As New List(Of Tuple(Of String, UInteger, String))
+
+    ''' <summary>The simulator fires a system event ("Crashed", "Sim" with 1 or 0, "FlightPlanActivated" with the plan's file).</summary>
+    Public Shared Sub Fire(ByVal name As String, Optional ByVal data As UInteger = 0, Optional ByVal fileName As String = Nothing)
+        SystemEvents.Add(Tuple.Create(name, data, fileName))
+    End Sub
 
     Friend Shared NextObjectID As UInteger = 1
 

@@ -40,6 +40,7 @@ Public Class SimConnect
     Private ReadOnly mClientDefs As New Dictionary(Of UInteger, List(Of UInteger()))
     Private mSendID As UInteger
     Private mClosed, mQuit As Boolean
+    Private mEventsSeen As Integer = FSXSim.SystemEvents.Count
 
     ''' <summary>Opens the connection; fails as the real one does when no simulator is running.</summary>
     Public Sub New(ByVal szName As String, ByVal hWnd As IntPtr, ByVal UserEventWin32 As UInteger, ByVal hEventHandle As System.Threading.WaitHandle, ByVal ConfigIndex As UInteger)
@@ -79,6 +80,14 @@ Public Class SimConnect
                 If r.Period = SIMCONNECT_PERIOD.ONCE Then mRequests.Remove(r)
                 mQueue.Enqueue(New SIMCONNECT_RECV_SIMOBJECT_DATA With {.dwRequestID = r.ID, .dwDefineID = r.Define, .dwentrynumber = 1, .dwoutof = 1, .dwData = UserAircraft(r.Define)})
             Next
+            ' System events fired since the last receive reach this connection under the IDs it subscribed them with.
+            For Each e As Tuple(Of String, UInteger, String) In FSXSim.SystemEvents.Skip(mEventsSeen).ToArray()
+                For Each s As KeyValuePair(Of UInteger, String) In mSystemEvents
+                    If s.Value <> e.Item1 Then Continue For
+                    If e.Item3 Is Nothing Then mQueue.Enqueue(New SIMCONNECT_RECV_EVENT With {.uEventID = s.Key, .dwData = e.Item2}) Else mQueue.Enqueue(New SIMCONNECT_RECV_EVENT_FILENAME With {.uEventID = s.Key, .dwData = e.Item2, .szFileName = e.Item3})
+                Next
+            Next
+            mEventsSeen = FSXSim.SystemEvents.Count
         End If
         Do While mQueue.Count > 0
             Dim m As SIMCONNECT_RECV = mQueue.Dequeue()

@@ -4,6 +4,7 @@ Imports CalleLor
 Imports FSUIPCSim
 
 ''' <summary>The FS9 link through FSUIPC_Main against the simulator stand-in (one class: they share its state).</summary>
+<Collection("FS9Sim")>
 Public Class CalleLorTests
 
     Private Shared Sub Connected(ByVal running As Boolean, ByRef link As FSUIPC_Main, ByRef state As Boolean)
