@@ -330,7 +330,7 @@ Partial Public Class Options_Control
         ol_DynamicRateofChange.Text = os_DynamicRateofChange.Value.ToString + " %"
         Reset_Save()
     End Sub
-    Private Sub chk_chooseFS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chk_chooseFS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_chooseFS.CheckedChanged
         If chk_chooseFS.Checked = True Then
             chooseFSVersionatStartup = True
         Else
@@ -426,7 +426,7 @@ Partial Public Class Options_Control
         Reset_Save()
     End Sub
 
-    Private Sub os_Thermal_Generation_ValueChanged(ByVal sender As System.Object, ByVal value As Decimal)
+    Private Sub os_Thermal_Generation_ValueChanged(ByVal sender As System.Object, ByVal value As Decimal) Handles os_Thermal_Generation.ValueChanged
         ol_thermal_generation.Text = os_Thermal_Generation.Value.ToString + " %"
         Reset_Save()
     End Sub
@@ -436,12 +436,12 @@ Partial Public Class Options_Control
         Reset_Save()
     End Sub
 
-    Private Sub os_Maximum_Downdraft_Rate_ValueChanged(ByVal sender As System.Object, ByVal value As Decimal)
+    Private Sub os_Maximum_Downdraft_Rate_ValueChanged(ByVal sender As System.Object, ByVal value As Decimal) Handles os_Maximum_Downdraft_Rate.ValueChanged
         ol_Maximum_Downdraft_Rate.Text = os_Maximum_Downdraft_Rate.Value.ToString + " fpm"
         Reset_Save()
     End Sub
 
-    Private Sub os_Maximum_Updraft_Thermal_Rate_ValueChanged(ByVal sender As System.Object, ByVal value As Decimal)
+    Private Sub os_Maximum_Updraft_Thermal_Rate_ValueChanged(ByVal sender As System.Object, ByVal value As Decimal) Handles os_Maximum_Updraft_Thermal_Rate.ValueChanged
         ol_Maximum_Updraft_Thermal_Rate.Text = os_Maximum_Updraft_Thermal_Rate.Value.ToString + " fpm"
         Reset_Save()
     End Sub
@@ -467,20 +467,20 @@ Partial Public Class Options_Control
 
 #End Region
 
-    Private Sub os_WakeStrength_ValueChanged(ByVal sender As System.Object, ByVal value As Decimal)
+    Private Sub os_WakeStrength_ValueChanged(ByVal sender As System.Object, ByVal value As Decimal) Handles os_WakeStrength.ValueChanged
         ol_WakeStrength.Text = os_WakeStrength.Value.ToString + " %"
         Reset_Save()
     End Sub
 
-    Private Sub oc_DepictHurricanes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub oc_DepictHurricanes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles oc_DepictHurricanes.CheckedChanged
         Reset_Save()
     End Sub
 
-    Private Sub oc_CreateVirtualStations_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub oc_CreateVirtualStations_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles oc_CreateVirtualStations.CheckedChanged
         Reset_Save()
     End Sub
 
-    Private Sub oc_EnhanceRouteCoverage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub oc_EnhanceRouteCoverage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles oc_EnhanceRouteCoverage.CheckedChanged
         Reset_Save()
     End Sub
 

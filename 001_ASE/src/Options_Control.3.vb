@@ -106,15 +106,15 @@ Partial Public Class Options_Control
         Reset_Save()
     End Sub
 
-    Private Sub oc_DepictHurricanes_CheckedChanged_1(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub oc_DepictHurricanes_CheckedChanged_1(ByVal sender As Object, ByVal e As EventArgs) Handles oc_DepictHurricanes.CheckedChanged
         Reset_Save()
     End Sub
 
-    Private Sub oc_CreateVirtualStations_CheckedChanged_1(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub oc_CreateVirtualStations_CheckedChanged_1(ByVal sender As Object, ByVal e As EventArgs) Handles oc_CreateVirtualStations.CheckedChanged
         Reset_Save()
     End Sub
 
-    Private Sub oc_EnhanceRouteCoverage_CheckedChanged_1(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub oc_EnhanceRouteCoverage_CheckedChanged_1(ByVal sender As Object, ByVal e As EventArgs) Handles oc_EnhanceRouteCoverage.CheckedChanged
         Reset_Save()
     End Sub
 
