@@ -98,7 +98,7 @@ Public Class ASA_Imagery
         g.Dispose()
 
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconAirplane.png") <> "" Then
-            AirplaneIcon = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconAirplane.png")
+            AirplaneIcon = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconAirplane.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconCloudFew.png") <> "" Then
             ' MultiImage indices come from load order alone: Few 0, Sct 1, Bkn 2, Ovc 3, CB 4,
@@ -106,7 +106,7 @@ Public Class ASA_Imagery
             ' Visibility-IMC 12, MMC 13, VMC 14. CreateWxDataTagList and Draw_DataTagList use
             ' these numbers directly, and a missing file shifts every later image down one place.
             ReDim Preserve MultiImage(0)
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconCloudFew.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconCloudFew.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconCloudSct.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -114,7 +114,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconCloudSct.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconCloudSct.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconCloudBkn.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -122,7 +122,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconCloudBkn.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconCloudBkn.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconCloudOvc.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -130,7 +130,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconCloudOvc.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconCloudOvc.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconCloudCB.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -138,7 +138,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconCloudCB.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconCloudCB.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Misc.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -146,7 +146,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Misc.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Misc.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Light.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -154,7 +154,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Light.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Light.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Mod.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -162,7 +162,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Mod.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Mod.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-More.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -170,7 +170,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-More.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-More.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Heavy.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -178,7 +178,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Heavy.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconPrecip-Heavy.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconHurricane-Northern.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -186,7 +186,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconHurricane-Northern.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconHurricane-Northern.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconHurricane-Southern.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -194,7 +194,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconHurricane-Southern.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconHurricane-Southern.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-IMC.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -202,7 +202,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-IMC.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-IMC.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-MMC.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -210,7 +210,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-MMC.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-MMC.png"))
         End If
         If FileSystem.Dir(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-VMC.png") <> "" Then
             If MultiImage Is Nothing Then
@@ -218,7 +218,7 @@ Public Class ASA_Imagery
             Else
                 ReDim Preserve MultiImage(UBound(MultiImage) + 1)
             End If
-            MultiImage(UBound(MultiImage)) = New Bitmap(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-VMC.png")
+            MultiImage(UBound(MultiImage)) = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\mapiconVisibility-VMC.png"))
         End If
         WindArrowImage = New Bitmap(IO.File.OpenRead(ASA_Data.ASAAppPath & "\Images\WindArrowSliver.png"))
         Range = 500
@@ -1458,7 +1458,7 @@ Public Class ASA_Imagery
 
         ' Image.FromFile throws when the tile file is missing, so every tile the view can touch
         ' must exist under rootfolder.
-        TileBMP = Image.FromFile(rootfolder & TileFile)
+        TileBMP = Image.FromStream(IO.File.OpenRead(rootfolder & TileFile))
         g = Graphics.FromImage(ThisImage)
         If DoItSlow Then
             System.Threading.Thread.Sleep(300)
@@ -1490,7 +1490,7 @@ Public Class ASA_Imagery
         ' having already covered this tile's part of the view.
         If TileFile <> LastFile Then
             TileBMP.Dispose()
-            TileBMP = Image.FromFile(rootfolder & TileFile)
+            TileBMP = Image.FromStream(IO.File.OpenRead(rootfolder & TileFile))
             If DoItSlow Then
                 System.Threading.Thread.Sleep(300)
             End If
@@ -1522,7 +1522,7 @@ Public Class ASA_Imagery
 
         If TileFile <> LastFile Then
             TileBMP.Dispose()
-            TileBMP = Image.FromFile(rootfolder & TileFile)
+            TileBMP = Image.FromStream(IO.File.OpenRead(rootfolder & TileFile))
             If DoItSlow Then
                 System.Threading.Thread.Sleep(300)
             End If
@@ -1551,7 +1551,7 @@ Public Class ASA_Imagery
 
         If TileFile <> LastFile Then
             TileBMP.Dispose()
-            TileBMP = Image.FromFile(rootfolder & TileFile)
+            TileBMP = Image.FromStream(IO.File.OpenRead(rootfolder & TileFile))
             If DoItSlow Then
                 System.Threading.Thread.Sleep(300)
             End If
@@ -1586,5 +1586,121 @@ Public Class ASA_Imagery
         modif.longitude = LonDiff
         Dim output As LLFuncs.LLCoords = LLFuncs.LatLonAdd(cent, modif)
         Return output
+    End Function
+
+    ''' <summary>
+    ''' Renders the map around RefLat/RefLon into ThisImage: background tiles, the weather symbols
+    ''' of the stations in view, winds, SIGMETs, airports, VORs and NDBs, stations, PIREPs, the
+    ''' route and the airplane, each as its toggle says. ActiveDTL keeps the stations in view with
+    ''' their rendered positions, which a click on the map is matched against.
+    ''' </summary>
+    Public Sub Render_Map()
+        Clear()
+        ActiveDTL = New_DataTagList(TagTypeList.WxStation, 1000, Brushes.Cyan)
+        AirportDTL = New_DataTagList(TagTypeList.Airport, 300, Brushes.LightGray)
+        VORDTL = New_DataTagList(TagTypeList.VOR, 300, Brushes.LimeGreen)
+        NDBDTL = New_DataTagList(TagTypeList.NDB, 300, Brushes.Orange)
+        PIREPDTL = New_DataTagList(TagTypeList.Pireps, 2000, Brushes.Yellow)
+        Dim routeDTL As DataTagStruct = New_DataTagList(TagTypeList.Route, 10000, Brushes.Yellow)
+        For L As Integer = 0 To 146
+            For i As Integer = 0 To If(Station.IndexedStationData(L).StationData Is Nothing, -1, UBound(Station.IndexedStationData(L).StationData))
+                With Station.IndexedStationData(L).StationData(i)
+                    If .ICAOID IsNot Nothing AndAlso Add_DataTagItem(ActiveDTL, .ICAOID, .Latitude, .Longitude) Then
+                        ActiveDTL.Items(UBound(ActiveDTL.Items)).StationLIndex = L
+                        ActiveDTL.Items(UBound(ActiveDTL.Items)).StationDataIndex = i
+                        ActiveDTL.Items(UBound(ActiveDTL.Items)).NoDataStation = Weather.GetPointData(.ICAOID).ICAOID Is Nothing
+                    End If
+                End With
+            Next
+            If Toggle_Airports Then
+                For i As Integer = 0 To If(Station.IndexedAirportData(L).StationData Is Nothing, -1, UBound(Station.IndexedAirportData(L).StationData))
+                    With Station.IndexedAirportData(L).StationData(i)
+                        If .ICAOID IsNot Nothing AndAlso Add_DataTagItem(AirportDTL, .ICAOID, .Latitude, .Longitude) Then AirportDTL.Items(UBound(AirportDTL.Items)).StationDataIndex = i
+                    End With
+                Next
+            End If
+        Next
+        If Toggle_VORNDBs And Station.VORData IsNot Nothing Then
+            For Each v As Station.VORNDBStruct In Station.VORData
+                Add_DataTagItem(VORDTL, v.Ident, v.Lat, v.Lon)
+            Next
+        End If
+        If Toggle_VORNDBs And Station.NDBData IsNot Nothing Then
+            For Each v As Station.VORNDBStruct In Station.NDBData
+                Add_DataTagItem(NDBDTL, v.Ident, v.Lat, v.Lon)
+            Next
+        End If
+        MetDTLs = Nothing
+        If Toggle_METREPs And ASA_Air_and_Sigmets.MetsList IsNot Nothing Then
+            For Each met As ASA_Air_and_Sigmets.MetsStruct In ASA_Air_and_Sigmets.MetsList
+                If met.Boundaries IsNot Nothing Then
+                    Dim metDTL As DataTagStruct = New_DataTagList(TagTypeList.Sigmets, 10000, Brushes.Aqua)
+                    For Each b As ASA_Air_and_Sigmets.BoundariesStruct In met.Boundaries
+                        Add_DataTagItem(metDTL, met.MetName, b.Latitude, b.Longitude, True)
+                    Next
+                    ReDim Preserve MetDTLs(If(MetDTLs Is Nothing, 0, UBound(MetDTLs) + 1))
+                    MetDTLs(UBound(MetDTLs)) = metDTL
+                End If
+            Next
+        End If
+        If Toggle_METREPs And ASA_Air_and_Sigmets.PirepsList IsNot Nothing Then
+            For Each pr As ASA_Air_and_Sigmets.PirepStruct In ASA_Air_and_Sigmets.PirepsList
+                Add_DataTagItem(PIREPDTL, pr.AicraftType, pr.Latitude, pr.Longitude)
+            Next
+        End If
+        If Toggle_Route Then
+            With User_FlightPlan.FlightPlan.FlightPlanData
+                If .Departure.AirportICAO IsNot Nothing Then Add_DataTagItem(routeDTL, .Departure.AirportICAO, .Departure.AirportDecimalLat, .Departure.AirportDecimalLon, True)
+                If .Waypoints IsNot Nothing Then
+                    For Each wp As User_FlightPlan.FlightPlan.Waypoint In .Waypoints
+                        If wp.ICAO IsNot Nothing Then Add_DataTagItem(routeDTL, wp.ICAO, wp.DecLat, wp.DecLon, True)
+                    Next
+                End If
+                If .Destination.AirportICAO IsNot Nothing Then Add_DataTagItem(routeDTL, .Destination.AirportICAO, .Destination.AirportDecimalLat, .Destination.AirportDecimalLon, True)
+            End With
+        End If
+
+        ' Draw_DataTagList fills RenderedPosition in the lists' own item arrays.
+        If Toggle_Clouds Or Toggle_Precip Or Toggle_Vis Then Draw_DataTagList(CreateWxDataTagList(ActiveDTL, ThisImage.Width, True, DoItSlow))
+        Draw_DataTagList(CreateWindsDataTagList())
+        If MetDTLs IsNot Nothing Then
+            For Each metDTL As DataTagStruct In MetDTLs
+                Draw_DataTagList(metDTL)
+            Next
+        End If
+        Draw_DataTagList(AirportDTL)
+        Draw_DataTagList(VORDTL)
+        Draw_DataTagList(NDBDTL)
+        If Toggle_Stations Then Draw_DataTagList(ActiveDTL)
+        Draw_DataTagList(PIREPDTL)
+        Draw_DataTagList(routeDTL)
+        If DrawAirplane And AirplaneIcon IsNot Nothing Then Draw_Airplane()
+        LastMapProc = Now
+    End Sub
+
+    Private Function New_DataTagList(ByVal tag As TagTypeList, ByVal smallrange As Integer, ByVal pointbrush As Brush) As DataTagStruct
+        Dim outDT As New DataTagStruct
+        outDT.TypeTag = tag
+        outDT.SmallRange = smallrange
+        outDT.PointBrush = pointbrush
+        outDT.LabelBrush = Brushes.White
+        outDT.LabelHighLightBrush = Brushes.Black
+        outDT.LabelSize = 11
+        outDT.ClickSize = New Size(12, 12)
+        Return outDT
+    End Function
+
+    ''' <summary>
+    ''' Adds an item when it lies in the view, or anywhere for SIGMET outlines and the route, whose
+    ''' lines cross the view's edge. Returns whether it was added.
+    ''' </summary>
+    Private Function Add_DataTagItem(ByRef inDT As DataTagStruct, ByVal label As String, ByVal lat As Single, ByVal lon As Single, Optional ByVal anywhere As Boolean = False) As Boolean
+        Dim half As Double = Range / 60 / 2
+        If Not anywhere And (Math.Abs(AvMath.LLFuncs.LatDif(lat, RefLat)) > half Or Math.Abs(AvMath.LLFuncs.LonDif(lon, RefLon)) > half) Then Return False
+        ReDim Preserve inDT.Items(If(inDT.Items Is Nothing, 0, UBound(inDT.Items) + 1))
+        inDT.Items(UBound(inDT.Items)).Label = label
+        inDT.Items(UBound(inDT.Items)).Lat = lat
+        inDT.Items(UBound(inDT.Items)).Lon = lon
+        Return True
     End Function
 End Class

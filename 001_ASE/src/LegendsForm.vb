@@ -5,6 +5,11 @@ Public Class LegendsForm
         AddHandler MouseDown, AddressOf LegendsForm_MouseDown
     End Sub
 
+    Private Sub LegendsForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The same legends page the main screen's task tree opens.
+        WebBrowser1.Navigate("file:///" & ASAAppPath & "/Documentation/MapLegends.htm")
+    End Sub
+
     Private Sub btn_close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub
