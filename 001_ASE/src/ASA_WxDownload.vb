@@ -21,6 +21,7 @@ Public Class ASA_WxDownload
     Public Shared CurrentWx() As Byte = Nothing
 
     Private Const TimeFormat As String = "yyyy-MM-dd\THH:mm\Z"
+    Private Shared ReadOnly DownloadLock As New Object
 
     Public Shared Function ServerURL() As String
         Dim url As String = Nothing
@@ -33,9 +34,18 @@ Public Class ASA_WxDownload
     ''' <summary>
     ''' Downloads the global file and stores it. With no date it fetches the current weather,
     ''' otherwise the weather of that date at theHour (UTC). Returns False, logging why, when the
-    ''' server can't be reached, has no file for the date, or the download was cancelled.
+    ''' server can't be reached, has no file for the date, or the download was cancelled. One
+    ''' download runs at a time: a new one waits for the one under way (which CancelDownload ends)
+    ''' and then clears CancelDownload for itself.
     ''' </summary>
     Public Shared Function Download_Global_Wx(Optional ByVal theDate As Date = Nothing, Optional ByVal theHour As String = Nothing) As Boolean
+        SyncLock DownloadLock
+            CancelDownload = False
+            Return DownloadLocked(theDate, theHour)
+        End SyncLock
+    End Function
+
+    Private Shared Function DownloadLocked(ByVal theDate As Date, ByVal theHour As String) As Boolean
         Dim url As String = ServerURL()
         If url Is Nothing Then
             LogMessage(ASA_Data.ASAAppData, "Weather download failed: no WeatherServerURL option set", "ASE_Log.txt", True, True)
