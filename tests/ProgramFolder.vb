@@ -1,5 +1,8 @@
 Imports System.IO
 
+' The parts keep their state in shared fields (and the stand-ins theirs), so test classes run one at a time.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The parts read their data files from Application.StartupPath, which under the test host is the
 ''' host's own folder: copy the data files that the build put beside the tests there.
