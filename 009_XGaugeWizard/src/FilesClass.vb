@@ -97,12 +97,12 @@ Public Class FilesClass
         'If we get to this point, we haven't found a value in the registry
         'Prompt the User
 
-        Dim m As New DraroFen_Util_Msg(AutoScaleSize)
+        Dim m As New HiFi_Util_Msg(AutoScaleSize)
         m.StartPosition = FormStartPosition.CenterScreen
         m.Message = "We were unable to locate required folders/files.  Please browse to your " & desc & " in the next screen.  This is usually " & extdesc & "."
         m.Title = desc & " Not Found!"
-        m.ButtonStyle = DraroFen_Util_Msg.eButtonStyle.OkOnly
-        m.MessageIcon = DraroFen_Util_Msg.eMessageIcon.msgExclamation
+        m.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+        m.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgExclamation
         m.ShowDialog()
         m.Close()
         m.Dispose()

@@ -781,7 +781,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Looks for fsx.exe and fs9.exe under each reported path. With exactly one found its name is
-    ''' used; with none or both, HiFi_Util_FSVersion is shown with the found names (Nothing when
+    ''' used; with none or both, DraroFen_Util_FSVersion is shown with the found names (Nothing when
     ''' none) and its FsVersion is taken.
     ''' </summary>
     Private Sub GetFSVersions()
@@ -816,7 +816,7 @@ Public Class Form1
         End If
 
         If FSCount > 1 Or FSCount = 0 Then
-            Dim FSPick As New HiFi_Util_FSVersion(AutoScaleSize)
+            Dim FSPick As New DraroFen_Util_FSVersion(AutoScaleSize)
             FSPick.PopFSVersionCombo(FSModes)
             FSPick.ShowDialog()
             fsVersion = FSPick.FsVersion
@@ -870,6 +870,10 @@ Public Class Form1
         GetFSVersions()
         PopulateFSPaths()
         AddHandler Me.MouseDown, AddressOf Form1_MouseDown
+    End Sub
+
+    Private Sub Form1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mouse_offset = New Point(-e.X, -e.Y)
     End Sub
 
     Private Sub Form1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
