@@ -671,8 +671,8 @@ Partial Public Class Wx_Config_Control
 
     Private Sub cbo_CloudAlt_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbo_CloudAlt.SelectedIndexChanged
         ' selectCloudLayers sets SelectedIndex itself, which raises this event again, and this
-        ' check stops that nested call.
-        If bCloudSelectChanged Then Return
+        ' check stops that nested call. Removing the selected item leaves no selection (-1).
+        If bCloudSelectChanged Or cbo_CloudAlt.SelectedIndex < 0 Then Return
         selectCloudLayers(cbo_CloudAlt.SelectedIndex)
     End Sub
 

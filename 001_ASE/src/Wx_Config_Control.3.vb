@@ -478,6 +478,7 @@ Partial Public Class Wx_Config_Control
 
                     For i = 1 To currWeatherData.Layers.Length - 1
                         ReDim Preserve varLAYERs(i)
+                        varLAYERs(i).AltitudeFT = currWeatherData.Layers(i).AltitudeFT
                         varLAYERs(i).Dewpoint = currWeatherData.Layers(i).Dewpoint
                         varLAYERs(i).SpeedKT = currWeatherData.Layers(i).SpeedKT
                         varLAYERs(i).DirectionT = currWeatherData.Layers(i).DirectionT
@@ -501,12 +502,12 @@ Partial Public Class Wx_Config_Control
                     Else
                         varInfo(0) = varLAYERs(i).AltitudeFT
                     End If
-                    varInfo(1) = varLAYERs(0).DirectionT
-                    varInfo(2) = varLAYERs(0).SpeedKT
-                    varInfo(3) = varLAYERs(0).Temperature
-                    varInfo(4) = varLAYERs(0).Dewpoint
-                    varInfo(5) = getTurb(varLAYERs(0).Turbulence)
-                    varInfo(6) = getShear(varLAYERs(0).Shear)
+                    varInfo(1) = varLAYERs(i).DirectionT
+                    varInfo(2) = varLAYERs(i).SpeedKT
+                    varInfo(3) = varLAYERs(i).Temperature
+                    varInfo(4) = varLAYERs(i).Dewpoint
+                    varInfo(5) = getTurb(varLAYERs(i).Turbulence)
+                    varInfo(6) = getShear(varLAYERs(i).Shear)
                     Call addWindItems(varInfo)
                 Next i
 

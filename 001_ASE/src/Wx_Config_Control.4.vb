@@ -34,9 +34,10 @@ Partial Public Class Wx_Config_Control
                 lbl_StationInfo.Text = "Station " & sStationID & " located at " & sDMSLat & " " & sDMSLong & " - " & sElevFt & "ft elevation"
                 lbl_AirportName.Text = sStationName
                 ' The METAR string is rebuilt only for user edits, not while text is filled from a
-                ' METAR or while the module is loading.
+                ' METAR, while the module is loading or while current weather or a template reloads
+                ' the boxes (RWLoading).
                 If Not bFromMetarTxt Then
-                    If Not Me.moduleLoading Then
+                    If Not Me.moduleLoading And Not RWLoading Then
                         ' The looked-up ICAO ID replaces the typed code, so applying weather uses
                         ' the station's own ID.
                         WxConfigCurrStation = sStationID
