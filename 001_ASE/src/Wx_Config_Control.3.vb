@@ -603,11 +603,11 @@ Partial Public Class Wx_Config_Control
 
 
     ''' <summary>
-    ''' Converts stored statute miles to the unit chosen in cb_visunits; index 0 returns the value
-    ''' unchanged.
+    ''' Converts stored statute miles to the unit chosen in cb_visunits; only index 1 is meters,
+    ''' so before a unit is chosen (-1) the box holds miles as PopBaseWeather puts them.
     ''' </summary>
     Private Function GetVisInSelectedUnits(ByVal insm As String) As String
-        If cb_visunits.SelectedIndex = 0 Then ' SM
+        If cb_visunits.SelectedIndex <> 1 Then ' SM
             Return insm
         Else
             Return AvMath.Conversion.SMToMeters(Val(insm)).ToString("0000")
@@ -616,7 +616,7 @@ Partial Public Class Wx_Config_Control
     End Function
 
     Private Function PutVisInSelectedUnits(ByVal invis As String) As String
-        If cb_visunits.SelectedIndex = 0 Then ' Sm
+        If cb_visunits.SelectedIndex <> 1 Then ' Sm
             Return invis
         Else
             Return AvMath.Conversion.MetersToSM(Val(invis)).ToString("00.0000")

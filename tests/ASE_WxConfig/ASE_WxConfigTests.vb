@@ -115,6 +115,9 @@ Public Class ASE_WxConfigTests
     Public Sub ASE_WxConfig_LoadsStationWeather_RefusesUnknownStation()
         Start()
         Observe("121853Z 27015KT 6SM -RA BKN025 OVC080 12/08 Q1005")
+        ' A first opening: the screen is made anew, its unit boxes not chosen yet.
+        If ASA_Data.mWxConfig IsNot Nothing Then ASA_Data.mWxConfig.Dispose()
+        ASA_Data.mWxConfig = Nothing
         Dim w As Wx_Config_Control = OpenScreen("KSEA")
         Assert.Equal("KSEA", Ctl(Of Control)(w, "txt_StationID").Text)
         Assert.Equal("270", Ctl(Of Control)(w, "lbl_WindDir").Text)
