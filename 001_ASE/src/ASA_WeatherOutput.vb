@@ -59,7 +59,7 @@ Public Class ASA_WeatherOutput
 
 
         If AtAircraft Then
-            WriteWx = ASA_Interpolation.NewGetInterpolatedWx(aclat, aclon, Nothing, False, True)
+            WriteWx = ASA_Interpolation.NewGetInterpolatedWx(aclat, aclon, "GLOB", False, True)
             WriteWx.ICAOID = Station.ICAOID
         ElseIf bLocalSuppression = True Then
             WriteWx = GetFS9History(Station.ICAOID)

@@ -431,6 +431,15 @@ Public Class Main_UI
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         If Not ASA_Data.mMain Is Nothing AndAlso ASA_Data.mMain.Visible Then ASA_Data.mMain.Update_Form_Items()
+        ' The main screen's init bar follows the first weather download; once weather is held, that
+        ' download has ended or automatic downloads are off, it completes and the buttons are enabled.
+        If Not ASA_Data.mMain Is Nothing AndAlso ASA_Data.mMain.NewProgPercentage < 100 Then
+            ASA_Data.mMain.NewProgPercentage = progDownload
+            If WorldData.Weather.LastUpdate <> Nothing Or (ASA_WxDownload.lastcomptime <> Nothing And progDownload = 0) Or Not CBool(ASA_Data.ASAOptions("AutomaticDownloads")) Then
+                ASA_Data.mMain.NewProgPercentage = 100
+                Me.EnableTrigger = True
+            End If
+        End If
         '***************************
         'If the main ASA form is active and not minimised,
         'Update the progress bars, DT and ASA sim mode
@@ -552,9 +561,9 @@ Public Class Main_UI
             ASA_Data.StoreActiveTime = tt
             'set ActiveDateTime_Modifier to sync
             ASA_Data.ActiveDateTime_Modifier = DateDiff(DateInterval.Minute, tt, Now.ToUniversalTime) * -1
-            'If LastSimTime depicts 5+ new mins, refresh the active time
+            'If the sim time jumps more than 5 mins either way, refresh the active time
 
-            If LastSimTime = Nothing Or (DateDiff(DateInterval.Minute, tt, LastSimTime)) > 5 Then
+            If LastSimTime = Nothing Or Math.Abs(DateDiff(DateInterval.Minute, LastSimTime, tt)) > 5 Then
                 LastSimTime = tt
                 ASA_Synthesis.RefreshWx(False)
             End If
