@@ -605,10 +605,11 @@ Partial Public Class Options_Control
         End If
 
         ' MergingData is raised while data is merged in by code, so those changes are not flagged
-        ' as user edits.
-        If MergingData = False Then
+        ' as user edits; raising the flag itself is no edit (it would raise this event again).
+        If MergingData = False And dg_station_edit.Columns(e.ColumnIndex).Name <> "Edited" Then
             'Raise the 'Edited' flag
             dg_station_edit.Rows(e.RowIndex).Cells("Edited").Value = True
+            enableStationEditButtons(True)
         End If
     End Sub
 

@@ -99,7 +99,10 @@ Partial Public Class Options_Control
             If TypeOf kv.Value Is CheckBox Then
                 CType(kv.Value, CheckBox).Checked = CBool(v)
             Else
-                CType(kv.Value, HiFiSimControls.HiFiTrackBar).Value = CInt(Val(v))
+                ' Moved off and back when unchanged, so its label (set by its handler) shows it too.
+                Dim s As HiFiSimControls.HiFiTrackBar = kv.Value
+                If s.Value = CInt(Val(v)) Then s.Value = IIf(s.Value = s.Minimum, s.Maximum, s.Minimum)
+                s.Value = CInt(Val(v))
             End If
         Next
         os_suppressionRange.Enabled = chk_local_Range_Suppression.Checked

@@ -6,6 +6,8 @@
 '   GET /global?date=yyyy-MM-dd&hour=HH       -> yyyy-MM-dd_HHZ.txt, gzip; 404 when not held
 '   GET .../post_pirep.php?latitude=..&longitude=..&locationtext=..&aircrafttype=..&pirepstring=..
 '                                             -> "0 OK" when stored, "1 ..." when the report is empty
+'   GET /<name>.dat, /<name>.bin              -> that station data file from the data folder (the options
+'                                                screen's "update from server"); 404 when not held
 Imports System.Globalization
 Imports System.IO
 Imports System.Net
@@ -107,6 +109,9 @@ Public Class WxServer
                 IO.File.AppendAllText(IO.Path.Combine(mFolder, "pireps.txt"), line & vbLf)
             End SyncLock
             Reply(ctx, 200, Encoding.UTF8.GetBytes("0 OK"))
+        ElseIf (path.EndsWith(".dat") OrElse path.EndsWith(".bin")) AndAlso IO.File.Exists(IO.Path.Combine(mFolder, IO.Path.GetFileName(ctx.Request.Url.AbsolutePath))) Then
+            ctx.Response.ContentType = "application/octet-stream"
+            Reply(ctx, 200, IO.File.ReadAllBytes(IO.Path.Combine(mFolder, IO.Path.GetFileName(ctx.Request.Url.AbsolutePath))))
         Else
             Reply(ctx, 404, Encoding.UTF8.GetBytes("not found"))
         End If

@@ -267,4 +267,79 @@ Public Class ASE_OptionsTests
             host.Close()
         End Try
     End Sub
+    ''' <summary>A user's edit of a grid cell, as typed.</summary>
+    Private Shared Sub Type(ByVal grid As DataGridView, ByVal id As String, ByVal column As String, ByVal text As String)
+        grid.CurrentCell = Row(grid, id).Cells(column)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+        grid.NotifyCurrentCellDirty(True)
+        grid.EndEdit()
+    End Sub
+
+    Private Shared Function Row(ByVal grid As DataGridView, ByVal id As String) As DataGridViewRow
+        Return grid.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells(0).Value) = id)
+    End Function
+
+    <Fact>
+    Public Sub ASE_Options_StationEditor_EditSaveRefreshUpdateFromServerDelete()
+        Dim host As Form = Nothing
+        Dim o As Options_Control = Start(host)
+        Dim appData As String = CStr(Data("ASAAppData"))
+        ASA_Paths.CheckDatFiles()
+        If File.Exists(appData & "\StationsEdits\vorstations.dat") Then File.Delete(appData & "\StationsEdits\vorstations.dat")
+        Dim served As String = Path.Combine(Path.GetTempPath(), "ase_srv_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(served)
+        File.Copy(Path.Combine(Application.StartupPath, "Data", "vorstations.dat"), Path.Combine(served, "vorstations.dat"))
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim srv As New Global.WxServer.WxServer(port, served)
+        srv.Start()
+        ASA_Data.ASAOptions.SetOption("WeatherServerURL", srv.Url)
+        Try
+            Click(o, "btn_station_edits")
+            Ctl(Of ComboBox)(o, "cbo_station_edits").SelectedItem = "VOR"
+            Dim grid As DataGridView = Ctl(Of DataGridView)(o, "dg_station_edit")
+            Assert.Equal(116.8F, CSng(Row(grid, "SEA").Cells("Frequency").Value))
+
+            ' An edit and a disabled station, saved: the station loader reads the edit copy.
+            Type(grid, "SEA", "Frequency", "117.5")
+            Assert.Equal(True, Row(grid, "SEA").Cells("Edited").Value)
+            Row(grid, "BTG").Cells("Disabled").Value = True
+            Assert.True(Ctl(Of Button)(o, "btn_save_edit").Enabled)
+            Click(o, "btn_save_edit")
+            Assert.Equal(117.5F, Station.VORLookup("SEA").Freq)
+            Assert.Null(Station.VORLookup("BTG").Ident)
+            Click(o, "btn_refresh")
+            Assert.Equal(117.5F, CSng(Row(grid, "SEA").Cells("Frequency").Value))
+            Assert.Null(Row(grid, "BTG"))
+
+            ' Update from the server, merged: with "None" the user's edit stays, the missing station returns.
+            Ctl(Of RadioButton)(o, "opt_none").Checked = True
+            Type(grid, "SEA", "Frequency", "118")
+            Using Answer("btn_OK")
+                Click(o, "btn_updatefile")
+            End Using
+            Assert.Equal(118.0F, Station.VORLookup("SEA").Freq)
+            Assert.Equal("BTG", Station.VORLookup("BTG").Ident)
+
+            ' The server down: the copy stays as it is.
+            srv.Stop()
+            Using Answer("btn_OK")
+                Click(o, "btn_updatefile")
+            End Using
+            Assert.Equal(118.0F, CSng(Row(grid, "SEA").Cells("Frequency").Value))
+
+            ' Deleting the edit copy without a download reads the original again.
+            Using Answer("btn_Cancel")
+                Click(o, "btn_deleteEditFile")
+            End Using
+            Assert.Equal(116.8F, CSng(Row(grid, "SEA").Cells("Frequency").Value))
+            Assert.Equal(116.8F, Station.VORLookup("SEA").Freq)
+        Finally
+            srv.Stop()
+            host.Close()
+        End Try
+    End Sub
 End Class
