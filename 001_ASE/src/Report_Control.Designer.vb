@@ -22,9 +22,11 @@ Partial Class Report_Control
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
         Me.TextBox_ID = New System.Windows.Forms.TextBox
         Me.CheckBox_Synctoclosest = New System.Windows.Forms.CheckBox
         Me.txt_report = New System.Windows.Forms.TextBox
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
         '
         'TextBox_ID
@@ -56,6 +58,10 @@ Partial Class Report_Control
         Me.txt_report.TabIndex = 2
         Me.txt_report.Name = "txt_report"
         '
+        'Timer1
+        '
+        Me.Timer1.Interval = 2000
+        '
         'Report_Control
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
@@ -77,5 +83,6 @@ Partial Class Report_Control
     Friend WithEvents TextBox_ID As System.Windows.Forms.TextBox
     Friend WithEvents CheckBox_Synctoclosest As System.Windows.Forms.CheckBox
     Friend WithEvents txt_report As System.Windows.Forms.TextBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
 
 End Class

@@ -225,6 +225,8 @@ Public Class Main_UI
             Exit Sub
         End If
 
+        ' A processed plan is not cancelled, also after Clear marked it so.
+        FlightPlan.FlightPlanCancelled = False
         Me.Close()
 
     End Sub
