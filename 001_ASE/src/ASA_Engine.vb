@@ -1067,19 +1067,16 @@ Public Class ASA_Engine
                 grDest.Dispose()
 
                 'reduce image to 16
-                Bmp16 = New Bitmap(373, 281, System.Drawing.Imaging.PixelFormat.Format16bppRgb565)
-                grDest = Graphics.FromImage(Bmp16)
-                grDest.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBilinear
-                grDest.DrawImage(BMP8, 0, 0)
-
-                grDest.Dispose()
+                Bmp16 = BMP8.Clone(destRect, System.Drawing.Imaging.PixelFormat.Format16bppRgb565)
                 BMP8.Dispose()
 
                 'File To Save Gauge To
                 Dim MC As String = ASA_FilesClass.GetFSPrivateDataPath(False) & "ASAMapImage.jpg"
                 ' Overwrites ASAMapImage.jpg in the sim's private data folder on each call. A save
                 ' that fails while the file is being read ends up in the Catch below.
-                Bmp16.Save(MC, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Using fs As New FileStream(MC, FileMode.Create)
+                    Bmp16.Save(fs, System.Drawing.Imaging.ImageFormat.Jpeg)
+                End Using
                 Bmp16.Dispose()
 
             Catch ex As Exception

@@ -76,6 +76,8 @@ Partial Public Class ASA_Engine
             WriteRunInProgress = False
             PerformedFirstWrite = True
             WxWriteTimeTracker = Now
+            ' Auto-select: the graphics snapshot for the weather now at the aircraft.
+            ASA_Graphics_Capture.InstallCapture(Nothing)
         End If
     End Sub
 
@@ -151,7 +153,32 @@ Partial Public Class ASA_Engine
         If SynthResetForce Then SynthResetForce = False : ASA_Synthesis.RefreshWx(False)
     End Sub
 
+    Private Shared LastATISKey As String = Nothing
+    Private Shared LastATISDest As String = Nothing
+
     Public Shared Sub Start_VoiceThread()
+        voc = StartLoop(AddressOf Voice_Pass, 5000)
+    End Sub
+
+    ''' <summary>
+    ''' The voice thread (voc): with VoiceATIS on, the closest station's ATIS is read out when the
+    ''' closest station or the weather changes, each new bulletin under the next information letter;
+    ''' a new flight plan destination is read out once.
+    ''' </summary>
+    Public Shared Sub Voice_Pass()
+        If FS_Connected = False Or ASAVoice.inprog Or CBool(ASAOptions("VoiceATIS")) = False Then Exit Sub
+        Dim dest As String = User_FlightPlan.FlightPlan.FlightPlanData.Destination.AirportICAO
+        If dest IsNot Nothing And dest <> LastATISDest Then
+            LastATISDest = dest
+            ASAVoice.GO_Dest()
+            Exit Sub
+        End If
+        Dim closest As String = WorldData.Station.ClosestStations.Closest.ICAOID
+        Dim key As String = closest & WorldData.Weather.LastUpdate.ToString("o")
+        If closest Is Nothing Or key = LastATISKey Then Exit Sub
+        If LastATISKey IsNot Nothing Then ASAVoice.CurrentATISCODE = ASAVoice.CurrentATISCODE Mod 26 + 1
+        LastATISKey = key
+        ASAVoice.GO_Atis()
     End Sub
 
     Public Shared Sub Start_StationGenThread()
@@ -249,6 +276,32 @@ Partial Public Class ASA_Engine
     End Sub
 
     Public Shared Sub Start_ImageProcThread()
+        imt = StartLoop(AddressOf ImageProc_Pass, 5000)
+    End Sub
+
+    ''' <summary>
+    ''' The imagery thread (imt): while connected, renders the map image around the aircraft and
+    ''' writes the radar gauge image from it. The map screen's reference point and airplane setting
+    ''' are put back afterwards.
+    ''' </summary>
+    Public Shared Sub ImageProc_Pass()
+        If FS_Connected = False Or ASAMapImage Is Nothing Then Exit Sub
+        SyncLock ASAMapImage
+            Dim lat As Single = ASAMapImage.RefLat
+            Dim lon As Single = ASAMapImage.RefLon
+            Dim plane As Boolean = ASAMapImage.DrawAirplane
+            Try
+                ASAMapImage.RefLat = FS_Latitude
+                ASAMapImage.RefLon = FS_Longitude
+                ASAMapImage.DrawAirplane = True
+                ASAMapImage.Render_Map()
+                RadarFormat_and_Output(False, False)
+            Finally
+                ASAMapImage.RefLat = lat
+                ASAMapImage.RefLon = lon
+                ASAMapImage.DrawAirplane = plane
+            End Try
+        End SyncLock
     End Sub
 
     ''' <summary>

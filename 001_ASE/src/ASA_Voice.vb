@@ -93,8 +93,9 @@ Public Class ASA_Voice
         ClearScriptList()
         If inwx.ICAOID Is Nothing Then Exit Sub
         If inwx.Layers Is Nothing Then Exit Sub
+        ' The letter clips are named in lowercase, as the information letter below asks for them.
         For i = 1 To inwx.ICAOID.Length
-            AddToScriptList(voicedir & inwx.ICAOID.Substring(i - 1, 1) & ".wav")
+            AddToScriptList(voicedir & inwx.ICAOID.Substring(i - 1, 1).ToLower() & ".wav")
         Next
         AddToScriptList(voicedir + "information.wav")
         ' The code is turned into a lowercase letter clip, so 1 gives "a.wav" and 2 gives "b.wav".

@@ -346,6 +346,8 @@ Partial Class Graphics_Control
         'imgTreeView
         '
         Me.imgTreeView.ImageStream = CType(resources.GetObject("imgTreeView.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        ' Blank art: the nine tree icons are not in the .resx.
+        If Me.imgTreeView.Images.Count = 0 Then Me.imgTreeView.Images.AddStrip(New System.Drawing.Bitmap(16 * 9, 16))
         Me.imgTreeView.TransparentColor = System.Drawing.Color.Transparent
         Me.imgTreeView.Images.SetKeyName(0, "folder")
         Me.imgTreeView.Images.SetKeyName(1, "cloud")

@@ -247,8 +247,11 @@ Public Class Graphics_Control
                 Dim g As Graphics
 
                 ' A Bitmap made from a file keeps that file open until disposed, so it is copied
-                ' and released to let the screenshot be overwritten later.
-                rawBmp = New Bitmap(filePath)
+                ' and released to let the screenshot be overwritten later. Read through a
+                ' FileStream: GDI+ opens no backslash paths outside Windows.
+                Using fs As New System.IO.FileStream(filePath, System.IO.FileMode.Open, System.IO.FileAccess.Read), fileBmp As New Bitmap(fs)
+                    rawBmp = New Bitmap(fileBmp)
+                End Using
 
                 ' Resize the screenshot image
                 img = New System.Drawing.Bitmap(600, 400)
@@ -265,7 +268,9 @@ Public Class Graphics_Control
 
             Else
                 If (System.IO.File.Exists(ASA_Data.ASAAppData & "\Snapshot\Screenshot.bmp")) Then
-                    pic_screenshot.Image = System.Drawing.Image.FromFile(ASA_Data.ASAAppData & "\Snapshot\Screenshot.bmp")
+                    Using fs As New System.IO.FileStream(ASA_Data.ASAAppData & "\Snapshot\Screenshot.bmp", System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                        pic_screenshot.Image = New Bitmap(System.Drawing.Image.FromStream(fs))
+                    End Using
                 End If
             End If
 
@@ -307,8 +312,7 @@ Public Class Graphics_Control
 
         Try
             ASA_Graphics_Capture.GetScreenshot(selectedCapture)
-            ' Windows file names ignore case, so this is the same Screenshot.bmp loaded elsewhere.
-            LoadScreenshot(selectedCapturePath & "\screenshot.bmp")
+            LoadScreenshot(selectedCapturePath & "\Screenshot.bmp")
             pic_screenshot.Refresh()
 
 
@@ -327,7 +331,7 @@ Public Class Graphics_Control
             selectedCapturePath = tv_capture.SelectedNode.Tag
 
             ' Load the screenshot if available
-            LoadScreenshot(selectedCapturePath & "\screenshot.bmp")
+            LoadScreenshot(selectedCapturePath & "\Screenshot.bmp")
             currAutoSelect = PeldaTo.DraroFen_INIFile.ReadIni(selectedCapturePath & "\snapshot.cfg", "Snapshot Config", "WxInfAutoSelect", False, Nothing, Nothing)
             currWxInf = PeldaTo.DraroFen_INIFile.ReadIni(selectedCapturePath & "\snapshot.cfg", "Snapshot Config", "WxInf", False, Nothing, Nothing)
 
