@@ -163,17 +163,22 @@ Public Class ASA_Graphics_Capture
     ''' </summary>
     Public Shared Sub InstallCapture(ByVal CaptureName As String)
         If CaptureName Is Nothing Then
-            Dim category As String = CurrentWxInf()
-            Dim installed As String = ReadInstalled(fsVersion)
-            Dim fits As New List(Of String)
-            For Each c As String In {category, "Universal"}
-                If fits.Count > 0 OrElse Not IO.Directory.Exists(ASASnapshotPath) Then Exit For
+            ' The auto-select captures by weather influence; the weather is looked at only when there are some.
+            Dim auto As New Dictionary(Of String, List(Of String))
+            If IO.Directory.Exists(ASASnapshotPath) Then
                 For Each d As String In IO.Directory.GetDirectories(ASASnapshotPath)
                     Dim cfg As String = d & "\snapshot.cfg"
-                    If PeldaTo.DraroFen_INIFile.ReadIni(cfg, "Snapshot Config", "WxInf") = c AndAlso PeldaTo.DraroFen_INIFile.ReadIni(cfg, "Snapshot Config", "WxInfAutoSelect") = "True" Then fits.Add(IO.Path.GetFileName(d))
+                    If PeldaTo.DraroFen_INIFile.ReadIni(cfg, "Snapshot Config", "WxInfAutoSelect") <> "True" Then Continue For
+                    Dim c As String = PeldaTo.DraroFen_INIFile.ReadIni(cfg, "Snapshot Config", "WxInf")
+                    If Not auto.ContainsKey(c) Then auto(c) = New List(Of String)
+                    auto(c).Add(IO.Path.GetFileName(d))
                 Next
-            Next
-            If fits.Count = 0 OrElse fits.Contains(installed) Then Return
+            End If
+            If auto.Count = 0 Then Return
+            Dim category As String = CurrentWxInf()
+            Dim fits As List(Of String) = Nothing
+            If Not auto.TryGetValue(category, fits) AndAlso Not auto.TryGetValue("Universal", fits) Then Return
+            If fits.Contains(ReadInstalled(fsVersion)) Then Return
             CaptureName = fits(New Random().Next(fits.Count))
         End If
         Dim folder As String = ASASnapshotPath & "\" & CaptureName
