@@ -94,6 +94,8 @@ Public Class ASA_Paths
             PrintLine(opsfile, "AutomaticDownloadInterval=10")
             PrintLine(opsfile, "AutomaticDownloads=True")
             PrintLine(opsfile, "WeatherServerURL=http://127.0.0.1:8411/")
+            PrintLine(opsfile, "PirepURL=http://127.0.0.1:8411/awas/pirep/post_pirep.php")
+            PrintLine(opsfile, "HomePageURL=about:blank")
             PrintLine(opsfile, "CAVOKCloudGenerationPercent=50")
             PrintLine(opsfile, "NoDataCloudGenerationPercent=50")
             PrintLine(opsfile, "CirrusCloudGenerationPercent=50")

@@ -276,7 +276,6 @@
         Me.WebBrowser1.ScriptErrorsSuppressed = True
         Me.WebBrowser1.Size = New System.Drawing.Size(903, 286)
         Me.WebBrowser1.TabIndex = 301
-        Me.WebBrowser1.Url = New System.Uri("http://www.weather-vendor.example/ASEUserHome/", System.UriKind.Absolute)
         '
         'Panel1
         '

@@ -26,6 +26,13 @@ Public Class Main_Control
         Call SetStyle(ControlStyles.DoubleBuffer, True)
         Call SetStyle(ControlStyles.UserPaint, True)
         Call UpdateStyles()
+        setUpToolTips()
+        GoHome()
+    End Sub
+
+    ''' <summary>Shows the home page: the option HomePageURL.</summary>
+    Private Sub GoHome()
+        If ASAOptions IsNot Nothing AndAlso ASAOptions("HomePageURL") IsNot Nothing Then WebBrowser1.Navigate(CStr(ASAOptions("HomePageURL")))
     End Sub
 
     Private Sub setUpToolTips()
@@ -214,7 +221,7 @@ Public Class Main_Control
     End Sub
 
     Private Sub btn_NavHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_NavHome.Click
-        WebBrowser1.Navigate("http://www.weather-vendor.example/ASEUserHome/")
+        GoHome()
     End Sub
 
     Private Sub TreeView1_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeView1.NodeMouseClick
@@ -225,7 +232,7 @@ Public Class Main_Control
             ' needs a matching Case here.
             Select Case UCase(e.Node.Text)
                 Case Is = "ASE USER HOME"
-                    WebBrowser1.Navigate("http://www.weather-vendor.example/ASEUserHome/")
+                    GoHome()
                 Case Is = "VIEW WEATHER INFORMATION"
                     mMainUI.btn_report_Click(sender, e)
                 Case Is = "SPECIFY YOUR FLIGHT PLAN"

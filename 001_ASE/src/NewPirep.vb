@@ -3,14 +3,19 @@ Imports System.Windows.Forms
 
 Public Class NewPirep
 
-    Private Const postPirepURL As String = "http://wxreports.example/awas/pirep/post_pirep.php"
+    ''' <summary>The pilot-report service: the option PirepURL.</summary>
+    Private ReadOnly Property postPirepURL As String
+        Get
+            Return CStr(ASA_Data.ASAOptions("PirepURL"))
+        End Get
+    End Property
 
     Private Function PostPirep(ByVal pirep As ASA_Air_and_Sigmets.PirepStruct) As Boolean
 
         Dim postString As String
 
         'Create the POST
-        postString = "http://wxreports.example/awas/pirep/post_pirep.php?licensekey=" & _
+        postString = postPirepURL & "?licensekey=" & _
                 NorroVia.DraroFen_License.Licensekey
 
         'Truncate the pirep strings as necessary to prevent the post from being too long.
@@ -27,9 +32,10 @@ Public Class NewPirep
 
 
         'Remove any apostrophe characters in the strings since this will cause SQL problems
-        pirep.LocationText = Replace(pirep.LocationText, "'", "")
-        pirep.AicraftType = Replace(pirep.AicraftType, "'", "")
-        pirep.PirepString = Replace(pirep.PirepString, "'", "")
+        '(String.Replace keeps an empty text empty, where Replace would give Nothing)
+        pirep.LocationText = pirep.LocationText.Replace("'", "")
+        pirep.AicraftType = pirep.AicraftType.Replace("'", "")
+        pirep.PirepString = pirep.PirepString.Replace("'", "")
 
 
         postString &= "&machinecode=" & NorroVia.DraroFen_License.LC.Generate_MachineCode( _
