@@ -10,46 +10,11 @@ Imports WorldData
 ''' passes, then New_Part_2 as the splash calls it. No key is made; the check itself is not passed.
 ''' </summary>
 Public Class ASEStartTests
-    Private Shared Function Shared_(ByVal t As Type, ByVal name As String) As Object
-        Dim f As FieldInfo = t.GetField(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic)
-        Return f.GetValue(Nothing)
-    End Function
-
-    Private Shared Sub Call_(ByVal t As Type, ByVal name As String)
-        t.GetMethod(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
-    End Sub
-
     <Fact>
     Public Sub ASE_Start_BehindLicence_BuildsMainScreenAndLoadsStations()
-        ProgramFolder.Prepare()
-        Dim sim As String = Path.Combine(Path.GetTempPath(), "ase_sim_" & Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(sim & "Weather")
-        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\DraroFen\ASE")
-            k.SetValue("FSXPath", sim)
-            k.SetValue("FSXAppDataPath", sim)
-            k.SetValue("FSXMyDocsPath", sim)
-        End Using
-        ASA_Data.currDPIValue = 96
-        ASA_Data.autoScaleSize = 1
-        ASA_Paths.LoadASAPathInfo()
-        Dim appData As String = CStr(Shared_(GetType(ASA_Data), "ASAAppData"))
-        For Each d As String In {"StationsBackup", "StationsEdits"}
-            If Directory.Exists(appData & "/" & d) Then Directory.Delete(appData & "/" & d, True)
-        Next
-        File.WriteAllLines(appData & "/ASE.cfg", {"[ASE Settings]", "fsVersion=FSX", "ChooseFSVersionatStartup=False", "CurrOptionsFile=FSXOptions"})
-
-        ' ASA_Engine.New after DraroFen_License.Verify has passed.
-        Call_(GetType(ASA_Paths), "PopFSVersion")
-        Call_(GetType(ASA_Paths), "PopCurrOptionsFileName")
-        Call_(GetType(ASA_Paths), "PopFSPaths")
-        ASA_Data.ASAOptions = New ASA_Options(appData & "\Options\", appData & "\ASE.cfg")
-        Call_(GetType(ASA_Paths), "RestoreWxMappingFile")
-        Assert.True(File.Exists(sim & "Weather/wxmapping.bin"))
+        Dim appData As String = ASEStart.BehindLicence()
+        Assert.True(File.Exists(ASEStart.SimFolder & "Weather/wxmapping.bin"))
         ASA_Data.mMainUI = New Main_UI
-        ' Init_Thread's loads.
-        ASA_Paths.CheckDatFiles()
-        ASA_FilesClass.GetFSStationMappingFile(appData, "")
-        CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine)), ASA_Engine).Load_Internal_Stations()
         ASA_Data.mMainUI.InitComplete = True
         GetType(ASA_Data).GetField("mSplash", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, New ASASplash)
         Try

@@ -33,34 +33,10 @@ Public Class ASE_MainTests
 
     ''' <summary>The start behind the licence check (as tests/ASE/ASE_StartTests.vb); no key is made.</summary>
     Private Shared Function Start() As String
-        ProgramFolder.Prepare()
-        Dim appData As String
-        If Not mStarted Then
-            Dim sim As String = Path.Combine(Path.GetTempPath(), "ase_main_" & Guid.NewGuid().ToString("N")) & "/"
-            Directory.CreateDirectory(sim & "Weather")
-            Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\DraroFen\ASE")
-                For Each v As String In {"FSXPath", "FSXAppDataPath", "FSXMyDocsPath"}
-                    k.SetValue(v, sim)
-                Next
-            End Using
-            ASA_Data.currDPIValue = 96
-            ASA_Data.autoScaleSize = 1
-            ASA_Paths.LoadASAPathInfo()
-        End If
-        appData = CStr(GetType(ASA_Data).GetField("ASAAppData", Flags).GetValue(Nothing))
+        Dim appData As String = ASEStart.BehindLicence()
         SetD("ASA_ShuttingDown", False)
         ASA_Data.ForceShutDown = False
         If mStarted Then Return appData
-        File.WriteAllLines(appData & "/ASE.cfg", {"[ASE Settings]", "fsVersion=FSX", "ChooseFSVersionatStartup=False", "CurrOptionsFile=FSXOptions"})
-        If File.Exists(appData & "/Options/FSXOptions.cfg") Then File.Delete(appData & "/Options/FSXOptions.cfg")
-        For Each m As String In {"PopFSVersion", "PopCurrOptionsFileName", "PopFSPaths"}
-            GetType(ASA_Paths).GetMethod(m, Flags).Invoke(Nothing, Nothing)
-        Next
-        ASA_Data.ASAOptions = New ASA_Options(appData & "\Options\", appData & "\ASE.cfg")
-        GetType(ASA_Paths).GetMethod("RestoreWxMappingFile", Flags).Invoke(Nothing, Nothing)
-        ASA_Paths.CheckDatFiles()
-        ASA_FilesClass.GetFSStationMappingFile(appData, "")
-        CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine)), ASA_Engine).Load_Internal_Stations()
         If ASA_Data.mMainUI Is Nothing OrElse ASA_Data.mMainUI.IsDisposed Then ASA_Data.mMainUI = New Main_UI
         ASA_Data.mMainUI.InitComplete = True
         If ASA_Data.ASAMapImage Is Nothing Then ASA_Data.ASAMapImage = New ASA_Imagery

@@ -23,37 +23,13 @@ Public Class ASE_MapTests
         o.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(o, args)
     End Sub
 
-    Private Shared Sub Call_(ByVal t As Type, ByVal name As String)
-        t.GetMethod(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
-    End Sub
-
     ''' <summary>
     ''' The start behind the licence check (as tests/ASE/ASE_StartTests.vb), the main window and
     ''' the map image; no key is made.
     ''' </summary>
     Private Shared Sub Start()
         If mStarted Then Return
-        ProgramFolder.Prepare()
-        Dim sim As String = Path.Combine(Path.GetTempPath(), "ase_map_" & Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(sim & "Weather")
-        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\DraroFen\ASE")
-            k.SetValue("FSXPath", sim)
-            k.SetValue("FSXAppDataPath", sim)
-            k.SetValue("FSXMyDocsPath", sim)
-        End Using
-        ASA_Data.currDPIValue = 96
-        ASA_Data.autoScaleSize = 1
-        ASA_Paths.LoadASAPathInfo()
-        Dim appData As String = CStr(GetType(ASA_Data).GetField("ASAAppData", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing))
-        File.WriteAllLines(appData & "/ASE.cfg", {"[ASE Settings]", "fsVersion=FSX", "ChooseFSVersionatStartup=False", "CurrOptionsFile=FSXOptions"})
-        Call_(GetType(ASA_Paths), "PopFSVersion")
-        Call_(GetType(ASA_Paths), "PopCurrOptionsFileName")
-        Call_(GetType(ASA_Paths), "PopFSPaths")
-        ASA_Data.ASAOptions = New ASA_Options(appData & "\Options\", appData & "\ASE.cfg")
-        Call_(GetType(ASA_Paths), "RestoreWxMappingFile")
-        ASA_Paths.CheckDatFiles()
-        ASA_FilesClass.GetFSStationMappingFile(appData, "")
-        CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine)), ASA_Engine).Load_Internal_Stations()
+        ASEStart.BehindLicence()
         If ASA_Data.mMainUI Is Nothing Then ASA_Data.mMainUI = New Main_UI
         If ASA_Data.ASAMapImage Is Nothing Then ASA_Data.ASAMapImage = New ASA_Imagery
         mStarted = True

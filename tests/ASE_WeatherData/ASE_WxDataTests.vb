@@ -13,38 +13,10 @@ Imports WorldData
 Public Class ASE_WxDataTests
     Private Shared mAppData As String
 
-    Private Shared Sub Call_(ByVal t As Type, ByVal name As String)
-        t.GetMethod(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
-    End Sub
-
     ''' <summary>The start steps weather storage rests on: paths, options, stations and navaids, main window.</summary>
     Private Shared Function Prepare() As String
         If mAppData IsNot Nothing Then Return mAppData
-        ProgramFolder.Prepare()
-        Dim sim As String = Path.Combine(Path.GetTempPath(), "ase_wx_" & Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(sim & "Weather")
-        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\DraroFen\ASE")
-            k.SetValue("FSXPath", sim)
-            k.SetValue("FSXAppDataPath", sim)
-            k.SetValue("FSXMyDocsPath", sim)
-        End Using
-        ASA_Data.currDPIValue = 96
-        ASA_Data.autoScaleSize = 1
-        ASA_Paths.LoadASAPathInfo()
-        mAppData = CStr(GetType(ASA_Data).GetField("ASAAppData", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing))
-        For Each d As String In {"StationsBackup", "StationsEdits"}
-            If Directory.Exists(mAppData & "/" & d) Then Directory.Delete(mAppData & "/" & d, True)
-        Next
-        File.WriteAllLines(mAppData & "/ASE.cfg", {"[ASE Settings]", "fsVersion=FSX", "ChooseFSVersionatStartup=False", "CurrOptionsFile=FSXOptions"})
-        If File.Exists(mAppData & "/Options/FSXOptions.cfg") Then File.Delete(mAppData & "/Options/FSXOptions.cfg")
-        Call_(GetType(ASA_Paths), "PopFSVersion")
-        Call_(GetType(ASA_Paths), "PopCurrOptionsFileName")
-        Call_(GetType(ASA_Paths), "PopFSPaths")
-        ASA_Data.ASAOptions = New ASA_Options(mAppData & "\Options\", mAppData & "\ASE.cfg")
-        Call_(GetType(ASA_Paths), "RestoreWxMappingFile")
-        ASA_Paths.CheckDatFiles()
-        ASA_FilesClass.GetFSStationMappingFile(mAppData, "")
-        CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine)), ASA_Engine).Load_Internal_Stations()
+        mAppData = ASEStart.BehindLicence()
         If ASA_Data.mMainUI Is Nothing Then ASA_Data.mMainUI = New Main_UI
         If ASA_Data.mOptions Is Nothing Then ASA_Data.mOptions = New Options_Control
         Return mAppData

@@ -12,34 +12,10 @@ Imports WorldData
 Public Class ASE_WxConfigTests
     Private Shared mStarted As Boolean
 
-    Private Shared Sub Call_(ByVal t As Type, ByVal name As String)
-        t.GetMethod(name, BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).Invoke(Nothing, Nothing)
-    End Sub
-
     ' The steps of tests/ASE/ASE_StartTests.vb up to the station data, the main and options screens.
     Private Shared Sub Start()
         If mStarted Then Return
-        ProgramFolder.Prepare()
-        Dim sim As String = Path.Combine(Path.GetTempPath(), "ase_wxc_" & Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(sim & "Weather")
-        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\DraroFen\ASE")
-            k.SetValue("FSXPath", sim)
-            k.SetValue("FSXAppDataPath", sim)
-            k.SetValue("FSXMyDocsPath", sim)
-        End Using
-        ASA_Data.currDPIValue = 96
-        ASA_Data.autoScaleSize = 1
-        ASA_Paths.LoadASAPathInfo()
-        Dim appData As String = CStr(GetType(ASA_Data).GetField("ASAAppData", BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(Nothing))
-        File.WriteAllLines(appData & "/ASE.cfg", {"[ASE Settings]", "fsVersion=FSX", "ChooseFSVersionatStartup=False", "CurrOptionsFile=FSXOptions"})
-        Call_(GetType(ASA_Paths), "PopFSVersion")
-        Call_(GetType(ASA_Paths), "PopCurrOptionsFileName")
-        Call_(GetType(ASA_Paths), "PopFSPaths")
-        ASA_Data.ASAOptions = New ASA_Options(appData & "\Options\", appData & "\ASE.cfg")
-        Call_(GetType(ASA_Paths), "RestoreWxMappingFile")
-        ASA_Paths.CheckDatFiles()
-        ASA_FilesClass.GetFSStationMappingFile(appData, "")
-        CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine)), ASA_Engine).Load_Internal_Stations()
+        ASEStart.BehindLicence()
         ASA_Data.mMainUI = New Main_UI
         ASA_Data.mMainUI.Show()
         ASA_Engine.popControls("Options")
