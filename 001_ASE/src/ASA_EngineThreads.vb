@@ -305,9 +305,23 @@ Partial Public Class ASA_Engine
     End Sub
 
     ''' <summary>
-    ''' The weather as text for the radar gauge.
+    ''' The weather decoded as a few lines of text: the radar gauge's station and destination boxes
+    ''' and the map's station popup.
     ''' </summary>
     Public Shared Function DecodedTextString(ByVal inwx As WorldData.Weather.WeatherType) As String
-        Return inwx.SourceStrings.METAR
+        Dim s As String = inwx.ICAOID & If(inwx.ThunderStorms, "  Thunderstorm", "") & vbCrLf
+        If inwx.Layers IsNot Nothing Then
+            With inwx.Layers(0)
+                s &= "Wind " & If(.SpeedKT = 0, "calm", .DirectionT.ToString("000") & " at " & .SpeedKT & " KT" & If(.GustingToKT > 0, " gusting " & .GustingToKT, "")) & vbCrLf
+                s &= "Temp " & .Temperature.ToString("0") & " C, dew point " & .Dewpoint.ToString("0") & " C" & vbCrLf
+            End With
+        End If
+        s &= "Visibility " & inwx.VisibilitySM.ToString("0.##") & " SM" & vbCrLf
+        If inwx.Clouds Is Nothing Then
+            s &= "Sky clear" & vbCrLf
+        Else
+            s &= String.Join(", ", inwx.Clouds.Select(Function(c) {"Clear", "Few", "Few", "Scattered", "Scattered", "Broken", "Broken", "Broken", "Overcast"}(Math.Min(CInt(c.Coverage), 8)) & " " & c.BaseAltitudeFT & " ft")) & vbCrLf
+        End If
+        Return s & "QNH " & inwx.AltimeterQNH.ToString("0") & " hPa / " & AvMath.Conversion.MillibarsToInches(inwx.AltimeterQNH).ToString("0.00") & " inHg"
     End Function
 End Class

@@ -103,7 +103,7 @@ Public Class ASE_MapTests
         Assert.True(pop.Visible)
         Assert.StartsWith("KSEA - ", pop.IDString)
         Assert.Equal("KSEA 150653Z 18010KT 3SM -RA BKN008 OVC020 12/10 A2990", pop.METARString)
-        Assert.False(String.IsNullOrEmpty(pop.DecodedString))
+        Assert.Contains("Wind 180 at 10 KT" & vbCrLf & "Temp 12 C, dew point 10 C" & vbCrLf & "Visibility 3 SM", pop.DecodedString)
         Invoke(pop, "Timer1_Tick", Nothing, EventArgs.Empty)
         Assert.Equal(pop.METARString, CType(Ctl(pop, "Label_METAR"), Label).Text)
         ' A click away from every station closes it.
