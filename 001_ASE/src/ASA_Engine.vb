@@ -363,7 +363,7 @@ Public Class ASA_Engine
     Private Sub InitialiseFSInterface()
         Try
             mConnect = New ZalnoBex.Sim_Main(fsVersion, ASAAppData)
-            mConnect.FSConnect(Not bASASwitchtoGlobal, False, True, ForceSimConnectSP1Mode)
+            ASA_UpdateProcs.Attempt_SimConnect_Connection()
         Catch ex As Exception
             DraroFen_Logging.LogMessage(ASAAppData, "Simulator interface could not be loaded: " & ex.Message, "ASE_Log.txt", True, True)
         End Try

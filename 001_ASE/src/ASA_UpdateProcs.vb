@@ -4,11 +4,20 @@
 Public Class ASA_UpdateProcs
     ''' <summary>
     ''' Tries the simulator again while it is not connected, so ASE connects once it is started.
+    ''' The link polls through Windows Forms timers, which tick only on the UI thread: the connection
+    ''' is made there (through the main window, or the splash while it is not up yet), and the Open
+    ''' message is received at once so that the FSX poll starts.
     ''' </summary>
     Public Shared Sub Attempt_SimConnect_Connection()
         If ASA_SimEvents.mConnect Is Nothing Or ASA_Data.FS_Connected Then Exit Sub
+        Dim ui As Form = If(ASA_Data.mMainUI IsNot Nothing AndAlso ASA_Data.mMainUI.IsHandleCreated, ASA_Data.mMainUI, ASA_Data.mSplash)
         Try
+            If ui IsNot Nothing AndAlso ui.InvokeRequired Then
+                ui.Invoke(New MethodInvoker(AddressOf Attempt_SimConnect_Connection))
+                Exit Sub
+            End If
             ASA_SimEvents.mConnect.FSConnect(Not ASA_Data.bASASwitchtoGlobal, False, True, ASA_Data.ForceSimConnectSP1Mode)
+            ASA_SimEvents.mConnect.MaualReceive()
         Catch ex As Exception
             DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Simulator connection attempt failed: " & ex.Message, "ASA_SimConnectionLog.txt", False, True)
         End Try

@@ -69,17 +69,29 @@ Public Class ASE_EngineTests
         FSXSim.Seed("PLANE LONGITUDE", lon.ToString(Globalization.CultureInfo.InvariantCulture))
         FS9Sim.Seed("Latitude", lat.ToString(Globalization.CultureInfo.InvariantCulture))
         FS9Sim.Seed("Longitude", lon.ToString(Globalization.CultureInfo.InvariantCulture))
-        ' The simulator sends the aircraft's position once a second.
-        Threading.Thread.Sleep(1100)
-        ASA_SimEvents.mConnect.MaualReceive()
+        ' The simulator sends the aircraft's position once a second; the link's timers, started on
+        ' this thread where it connected, take it.
+        Dim t As Date = Now.AddMilliseconds(1700)
+        Do While Now < t
+            Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
     End Sub
+
+    Private Shared Function Until(ByVal f As Func(Of Boolean)) As Boolean
+        For i As Integer = 1 To 50
+            If f() Then Return True
+            Threading.Thread.Sleep(100)
+        Next
+        Return False
+    End Function
 
     ''' <summary>
     ''' Four stations at the corners of a box, the southern pair 10 C, 180/10, 10 SM, the northern 20 C,
     ''' 270/30, 2 SM, and the engine connected to the given simulator with the aircraft inside, nearer
     ''' the south.
     ''' </summary>
-    Private Shared Function Setup(ByVal version As String) As String
+    Private Shared Function Setup(ByVal version As String, Optional ByVal connect As Boolean = True) As String
         ProgramFolder.Prepare()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "ase_eng_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
@@ -108,8 +120,11 @@ Public Class ASE_EngineTests
         StationWx("KANE", 41.0F, -98.0F, 20, 270, 30, 2)
         FSXSim.Running = True : FS9Sim.Running = True
         If ASA_SimEvents.mConnect IsNot Nothing Then ASA_SimEvents.mConnect.FSClose()
+        ASA_SimEvents.mConnect = Nothing
+        Place(40.4, -99.0)
+        If Not connect Then Return dir
         ASA_SimEvents.mConnect = New ZalnoBex.Sim_Main(version, dir)
-        ASA_SimEvents.mConnect.FSConnect(True, True, False)
+        ASA_UpdateProcs.Attempt_SimConnect_Connection()
         Place(40.4, -99.0)
         ASA_SCAccess.Process_Queue()
         Return dir
@@ -133,6 +148,42 @@ Public Class ASE_EngineTests
     Private Shared Function Temperature(ByVal metar As String) As Integer
         Return CInt(Text.RegularExpressions.Regex.Match(metar, " (M?\d+)/M?\d+").Groups(1).Value.Replace("M", "-"))
     End Function
+
+    ''' <summary>
+    ''' The start's link: the init thread (here the test's) loads the simulator interface while the
+    ''' splash runs the UI thread; then only that thread's timers poll the simulator. When the
+    ''' simulator quits and comes back, the 10 s loop's retry connects again the same way.
+    ''' </summary>
+    <Fact>
+    Public Sub ASE_Engine_Link_ConnectsFromTheStartAndKeepsPolling()
+        Dim splash As ASASplash = Nothing
+        Dim ui As New Threading.Thread(Sub()
+                                           splash = New ASASplash
+                                           Windows.Forms.Application.Run(splash)
+                                       End Sub)
+        ui.SetApartmentState(Threading.ApartmentState.STA)
+        ui.Start()
+        Assert.True(Until(Function() splash IsNot Nothing AndAlso splash.IsHandleCreated))
+        SetD("mSplash", splash)
+        Try
+            For Each version As String In {"FSX", "FS9"}
+                Setup(version, False)
+                GetType(ASA_Engine).GetMethod("InitialiseFSInterface", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(ASA_Engine)), Nothing)
+                Assert.True(Until(Function() CBool(GetD("FS_Connected")) AndAlso Math.Abs(CDbl(GetD("FS_Latitude")) - 40.4) < 0.01), version)
+                FSXSim.Running = False : FS9Sim.Running = False
+                Assert.True(Until(Function() Not CBool(GetD("FS_Connected"))), version)
+                FSXSim.Running = True : FS9Sim.Running = True
+                Place(40.97, -99.0)
+                ASA_UpdateProcs.Attempt_SimConnect_Connection()
+                Assert.True(Until(Function() CBool(GetD("FS_Connected")) AndAlso Math.Abs(CDbl(GetD("FS_Latitude")) - 40.97) < 0.01), version)
+                splash.Invoke(New Action(AddressOf ASA_SimEvents.mConnect.FSClose))
+                SetD("FS_Connected", False)
+            Next
+        Finally
+            SetD("mSplash", Nothing)
+            splash.Invoke(New Action(AddressOf splash.Close))
+        End Try
+    End Sub
 
     <Fact>
     Public Sub ASE_Engine_MainLoop_WritesWeatherInterpolatedAtTheAircraft()

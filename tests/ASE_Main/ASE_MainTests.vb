@@ -179,9 +179,7 @@ Public Class ASE_MainTests
             FSXSim.Seed("PLANE ALTITUDE", "8000")
             If ASA_SimEvents.mConnect IsNot Nothing Then ASA_SimEvents.mConnect.FSClose()
             ASA_SimEvents.mConnect = New ZalnoBex.Sim_Main("FSX", appData)
-            ASA_SimEvents.mConnect.FSConnect(True, True, False)
-            Threading.Thread.Sleep(1100)
-            ASA_SimEvents.mConnect.MaualReceive()
+            ASA_UpdateProcs.Attempt_SimConnect_Connection()
             ASA_UpdateProcs.Update_ClosestStation()
             ASA_Data.ASAOptions.SetOption("AutomaticDownloads", True)
             ASA_Data.StoreActiveTime = Now.ToUniversalTime
