@@ -17,7 +17,7 @@ Public Class Briefing_Control
         ShowBriefing()
     End Sub
 
-    Private Sub Briefing_Control_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+    Private Sub Briefing_Control_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged, MyBase.Load
         If Me.Visible Then ShowBriefing()
     End Sub
 

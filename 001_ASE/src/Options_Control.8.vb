@@ -36,7 +36,7 @@ Partial Public Class Options_Control
     Private Sub EnableButtons(ByVal enable As Boolean)
         btn_load_options.Enabled = enable
         btn_create_new.Enabled = enable
-        btn_Delete.Enabled = enable
+        btn_Delete.Enabled = enable And selectedFile <> currOptionsFile
         cbo_options_files.Enabled = enable
         btn_save.Enabled = enable And isDirty
         btn_cancel.Enabled = enable And isDirty
@@ -95,14 +95,15 @@ Partial Public Class Options_Control
         bLoading = True
         For Each kv As KeyValuePair(Of String, Control) In OptionControls()
             Dim v As Object = ASAOptions(kv.Key)
-            If v Is Nothing Then Continue For
             If TypeOf kv.Value Is CheckBox Then
-                CType(kv.Value, CheckBox).Checked = CBool(v)
+                If v IsNot Nothing Then CType(kv.Value, CheckBox).Checked = CBool(v)
             Else
-                ' Moved off and back when unchanged, so its label (set by its handler) shows it too.
+                ' Moved off and back, so its label (set by its handler) shows it too, also where the
+                ' file holds no value or one past the slider's end.
                 Dim s As HiFiSimControls.HiFiTrackBar = kv.Value
-                If s.Value = CInt(Val(v)) Then s.Value = IIf(s.Value = s.Minimum, s.Maximum, s.Minimum)
-                s.Value = CInt(Val(v))
+                Dim n As Integer = If(v Is Nothing, s.Value, CInt(Val(v)))
+                s.Value = IIf(n <= s.Minimum, s.Maximum, s.Minimum)
+                s.Value = n
             End If
         Next
         os_suppressionRange.Enabled = chk_local_Range_Suppression.Checked
@@ -379,6 +380,17 @@ Partial Public Class Options_Control
                 dg_station_edit.Rows.Add(StationRow(st))
             Next
         End If
+        ' The rows the user edited or disabled, as saveStationEditChanges kept them with the copy.
+        If IO.File.Exists(fn & ".marks") Then
+            For Each ln As String In IO.File.ReadAllLines(fn & ".marks")
+                Dim v() As String = Split(ln, "::")
+                Dim row As DataGridViewRow = dg_station_edit.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells(0).Value) = v(0))
+                If row Is Nothing Then row = dg_station_edit.Rows(dg_station_edit.Rows.Add())
+                row.SetValues(v)
+                row.Cells("Disabled").Value = CBool(v(v.Length - 2))
+                row.Cells("Edited").Value = True
+            Next
+        End If
         MergingData = False
         enableStationEditButtons(False)
     End Sub
@@ -389,6 +401,7 @@ Partial Public Class Options_Control
     Private Sub CreateEditFile()
         IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(StationFilePath("StationsEdits")))
         IO.File.Copy(StationFilePath("StationsBackup"), StationFilePath("StationsEdits"), True)
+        IO.File.Delete(StationFilePath("StationsEdits") & ".marks")
         UseEditFile()
         btn_refresh_Click(Nothing, Nothing)
     End Sub
@@ -456,18 +469,21 @@ Partial Public Class Options_Control
     End Sub
 
     ''' <summary>
-    ''' The grid's rows, less the disabled ones, become the selected file's stations and its user copy.
+    ''' The grid's rows, less the disabled ones, become the selected file's stations and its user copy;
+    ''' the edited and disabled rows are kept beside it (.marks), one a line, for the merge.
     ''' </summary>
     Private Sub saveStationEditChanges()
         dg_station_edit.EndEdit()
         Dim sts As New List(Of Station.StationStruct)
         Dim navs As New List(Of Station.VORNDBStruct)
+        Dim marks As New List(Of String)
         For Each r As DataGridViewRow In dg_station_edit.Rows
-            If CBool(r.Cells("Disabled").Value) Then Continue For
             Dim v(r.Cells.Count - 1) As Object
             For i As Integer = 0 To v.Length - 1
                 v(i) = r.Cells(i).Value
             Next
+            If CBool(r.Cells("Edited").Value) Or CBool(r.Cells("Disabled").Value) Then marks.Add(Join(v, "::"))
+            If CBool(r.Cells("Disabled").Value) Then Continue For
             If IsNavaidFile() Then
                 navs.Add(New Station.VORNDBStruct With {.Ident = v(0), .Lat = v(1), .Lon = v(2), .Elev = v(3), .Freq = v(4), .Name = v(5), .Type = v(6)})
             Else
@@ -484,6 +500,7 @@ Partial Public Class Options_Control
             Case "ndbstations.dat" : ndbStationsStructArray = vorndbArray
         End Select
         WriteNewDatFile()
+        IO.File.WriteAllLines(StationFilePath("StationsEdits") & ".marks", marks)
     End Sub
 
     ''' <summary>
@@ -532,6 +549,7 @@ Partial Public Class Options_Control
                 saveStationEditChanges()
             Else
                 IO.File.Copy(tmp, StationFilePath("StationsEdits"), True)
+                IO.File.Delete(StationFilePath("StationsEdits") & ".marks")
                 UseEditFile()
                 btn_refresh_Click(Nothing, Nothing)
             End If

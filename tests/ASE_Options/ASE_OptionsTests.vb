@@ -132,6 +132,9 @@ Public Class ASE_OptionsTests
             Assert.Equal("FSXOptions", ASA_Data.currOptionsFile)
             Assert.Equal("FSXOptions", DraroFen_INIFile.ReadIni(appData & "\ASE.cfg", "ASE Settings", "CurrOptionsFile"))
             Assert.False(Ctl(Of Button)(o, "btn_Delete").Enabled)
+            ' After a switch of tab the file in use stays protected.
+            Click(o, "btn_cloud_options")
+            Assert.False(Ctl(Of Button)(o, "btn_Delete").Enabled)
             files.SelectedItem = "OptTest"
             Assert.True(Ctl(Of Button)(o, "btn_Delete").Enabled)
             Using Answer("btn_OK")
@@ -311,25 +314,25 @@ Public Class ASE_OptionsTests
             Click(o, "btn_save_edit")
             Assert.Equal(117.5F, Station.VORLookup("SEA").Freq)
             Assert.Null(Station.VORLookup("BTG").Ident)
+            ' Read again from the edit copy, as after a restart: the marks are kept with it.
             Click(o, "btn_refresh")
             Assert.Equal(117.5F, CSng(Row(grid, "SEA").Cells("Frequency").Value))
-            Assert.Null(Row(grid, "BTG"))
+            Assert.Equal(True, Row(grid, "BTG").Cells("Disabled").Value)
 
-            ' Update from the server, merged: with "None" the user's edit stays, the missing station returns.
+            ' Update from the server, merged: with "None" the user's edit stays, the disabled station stays out.
             Ctl(Of RadioButton)(o, "opt_none").Checked = True
-            Type(grid, "SEA", "Frequency", "118")
             Using Answer("btn_OK")
                 Click(o, "btn_updatefile")
             End Using
-            Assert.Equal(118.0F, Station.VORLookup("SEA").Freq)
-            Assert.Equal("BTG", Station.VORLookup("BTG").Ident)
+            Assert.Equal(117.5F, Station.VORLookup("SEA").Freq)
+            Assert.Null(Station.VORLookup("BTG").Ident)
 
             ' The server down: the copy stays as it is.
             srv.Stop()
             Using Answer("btn_OK")
                 Click(o, "btn_updatefile")
             End Using
-            Assert.Equal(118.0F, CSng(Row(grid, "SEA").Cells("Frequency").Value))
+            Assert.Equal(117.5F, CSng(Row(grid, "SEA").Cells("Frequency").Value))
 
             ' Deleting the edit copy without a download reads the original again.
             Using Answer("btn_Cancel")

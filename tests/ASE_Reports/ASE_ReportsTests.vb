@@ -122,4 +122,17 @@ Public Class ASE_ReportsTests
         End Using
         FlightPlan.FlightPlanData = keep
     End Sub
+
+    <Fact>
+    Public Sub ASE_Reports_Briefing_ShownAtFirstOpening()
+        ASEStart.BehindLicence()
+        If ASA_Data.mMainUI Is Nothing Then ASA_Data.mMainUI = New ASE.Main_UI
+        ASA_Data.mMainUI.Show()
+        Try
+            ASA_Data.mMainUI.btn_briefing_Click(Nothing, EventArgs.Empty)
+            Assert.StartsWith("No flight plan", CType(F(ASA_Data.mBriefing, "txt_briefing"), TextBox).Text)
+        Finally
+            ASA_Data.mMainUI.Hide()
+        End Try
+    End Sub
 End Class
