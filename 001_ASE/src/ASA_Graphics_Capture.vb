@@ -101,14 +101,19 @@ Public Class ASA_Graphics_Capture
 
         Dim m As New PeldaTo.HiFi_Util_Msg(autoScaleSize)
         m.StartPosition = FormStartPosition.CenterScreen
-        m.Message = "Please enter a name for this snapshot and choose its weather influence."
+        m.Message = "Please enter a name for this snapshot."
         m.Title = "Take Snapshot"
         m.ButtonStyle = PeldaTo.HiFi_Util_Msg.eButtonStyle.OkCancel
         m.MessageIcon = PeldaTo.HiFi_Util_Msg.eMessageIcon.msgQuestion
         m.TextboxRequired = True
-        m.ComboRequired = True
-        m.PopulateCombo(GetWxInfList())
         m.ShowDialog()
+        ' The selection list lies over the name box, so the weather influence is asked next.
+        If m.ButtonDialogResult = PeldaTo.HiFi_Util_Msg.eResult.OK And m.NewName <> Nothing Then
+            m.Message = "Please choose the weather influence for snapshot " & m.NewName & "."
+            m.ComboRequired = True
+            m.PopulateCombo(GetWxInfList())
+            m.ShowDialog()
+        End If
         Dim ok As Boolean = m.ButtonDialogResult = PeldaTo.HiFi_Util_Msg.eResult.OK
         Dim name As String = m.NewName, category As String = m.SelectedItem
         m.Dispose()

@@ -126,7 +126,7 @@ Public Class ASE_GraphicsTests
         Dim g As Graphics_Control = Start(host, sim)
         Dim seen As New List(Of String)
         Try
-            Using Answer(seen, "Take Snapshot|btn_OK|Evening|Stormy")
+            Using Answer(seen, "Take Snapshot|btn_OK|Evening", "Take Snapshot|btn_OK||Stormy")
                 Click(g, "btn_capture")
                 WaitFor(Function() Node(g, "Evening") IsNot Nothing)
             End Using
@@ -167,7 +167,7 @@ Public Class ASE_GraphicsTests
             End Using
             Assert.False(Directory.Exists(snap))
             Assert.Null(Node(g, "Evening"))
-            Assert.Equal(4, seen.Count)
+            Assert.Equal(5, seen.Count)
         Finally
             Finish(host)
         End Try
@@ -284,6 +284,31 @@ Public Class ASE_GraphicsTests
             Assert.NotNull(Node(g, "AutoSnapshot2"))
         Finally
             Registry.CurrentUser.DeleteSubKeyTree("Software\HiFi\XGraphics", False)
+            Finish(host)
+        End Try
+    End Sub
+
+    ''' <summary>Take Snapshot asks the name, then the weather influence: the list never lies over the name box.</summary>
+    <Fact>
+    Public Sub ASE_Graphics_Capture_NameBoxSeen()
+        Dim host As Form = Nothing, sim As String = Nothing
+        Dim g As Graphics_Control = Start(host, sim)
+        Dim shown As New List(Of String)
+        Dim look As New Timer With {.Interval = 20}
+        AddHandler look.Tick, Sub()
+                                  For Each f As HiFi_Util_Msg In Application.OpenForms.OfType(Of HiFi_Util_Msg)().Where(Function(x) x.Visible)
+                                      shown.Add(f.Controls.Find("txt_NewName", True)(0).Visible & "," & f.Controls.Find("cbo_selection", True)(0).Visible)
+                                  Next
+                              End Sub
+        Try
+            look.Start()
+            Using Answer(New List(Of String), "Take Snapshot|btn_OK|Night", "Take Snapshot|btn_OK||Clear")
+                Click(g, "btn_capture")
+                WaitFor(Function() Node(g, "Night") IsNot Nothing)
+            End Using
+            Assert.Equal({"True,False", "False,True"}, shown.Distinct().ToArray())
+        Finally
+            look.Dispose()
             Finish(host)
         End Try
     End Sub
