@@ -88,6 +88,8 @@ Public Class ASE_MapTests
         CType(Ctl(m, "txt_seek_station"), TextBox).Text = "ZZZZ"
         m.Go_ID()
         Assert.Equal("Selected Station not recognized", CType(Ctl(m, "lbl_status"), Label).Text)
+        ' The lookup past the stations reads the shipped airports.dat once only.
+        Assert.Single(Station.IndexedAirportData(Station.GetIndexBasedonICAOID("KSEA")).StationData, Function(a) a.ICAOID = "KSEA")
         Assert.Equal(Station.StationLookup("KSEA").Latitude, ASA_Data.ASAMapImage.RefLat)
         CType(Ctl(m, "txt_seek_station"), TextBox).Text = "KOLM"
         m.Go_ID()
