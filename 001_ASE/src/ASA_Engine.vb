@@ -439,6 +439,7 @@ Public Class ASA_Engine
         myprog = 100
         UpdateProgress(100, "Initialization Compete")
         mSplash.Refresh()
+        If ASAOptions("StartupWave") = True Then ASA_Audio.Play(ASAAppPath & "\Voice\startup.wav")
 
         mMainUI.lbl_build.Text = "Build " & System.Reflection.Assembly.GetExecutingAssembly.GetName().Version.MinorRevision.ToString("0")
         mMainUI.Show()

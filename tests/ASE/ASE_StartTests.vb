@@ -17,8 +17,15 @@ Public Class ASEStartTests
         ASA_Data.mMainUI = New Main_UI
         ASA_Data.mMainUI.InitComplete = True
         GetType(ASA_Data).GetField("mSplash", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, New ASASplash)
+        ' A program folder with the map images but without the start-up sound: the start asks
+        ' ASA_Audio for the sound, which logs it missing.
+        Dim appPath As FieldInfo = GetType(ASA_Data).GetField("ASAAppPath", BindingFlags.Static Or BindingFlags.NonPublic)
+        FileIO.FileSystem.CopyDirectory(ProgramFolder.Prepare() & "/Images", ASEStart.SimFolder & "Images")
         Try
+            appPath.SetValue(Nothing, ASEStart.SimFolder)
             ASA_Engine.New_Part_2()
+            appPath.SetValue(Nothing, ProgramFolder.Prepare())
+            Assert.Contains("Voice\startup.wav could not be found", File.ReadAllText(appData & "/ASE_Log.txt"))
             Assert.True(ASA_Data.mMainUI.Visible)
             Assert.True(ASA_Data.mMain IsNot Nothing AndAlso ASA_Data.mMainUI.Controls.Contains(ASA_Data.mMain))
             Assert.True(ASA_Data.mOptions IsNot Nothing)
