@@ -285,6 +285,8 @@ Public Class ASA_Interpolation
                 fakewx.SourceStrings.TAF = wxtaf
                 Dim wxoldelevationm As Single = WorldData.Station.IndexedStationData(fakewx.LIndex).StationData(fakewx.SIndex).ElevationM
                 If fakewx.Clouds Is Nothing = False Then
+                    ' The shift works on a copy of the layers, so the stored report stays as it is.
+                    fakewx.Clouds = fakewx.Clouds.Clone()
                     For cl = 0 To UBound(fakewx.Clouds)
                         ' Cloud bases are shifted from the reporting station's ground level to the
                         ' nearest station's ground level. Example: a 2000 ft base at a 100 m
@@ -872,7 +874,7 @@ Public Class ASA_Interpolation
                 End If
 
                 ' The radius doubles each pass (100, 200, 400 …) until a METAR and an aloft source
-                ' are both found. This loop has no pass limit.
+                ' are both found. Once it spans the globe there is nothing to interpolate.
                 While tempwx.SourceStrings.METAR Is Nothing _
                         Or tempwx.SourceStrings.METAR = "*" _
                         Or wx.Layers Is Nothing
@@ -911,6 +913,7 @@ Public Class ASA_Interpolation
                             End If
                         Next
                     End If
+                    If range >= 10800 Then Return New WorldData.Weather.WeatherType
                     range = range * 2
                     closest = WorldData.Station.ScanClosestStations(Latitude, longitude, range, 0)
                     If Slow = True Then Threading.Thread.Sleep(100)

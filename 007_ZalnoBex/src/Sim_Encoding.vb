@@ -615,8 +615,9 @@ Public Class Sim_Encoding
     ''' <remarks></remarks>
     Public Shared Function EncodeforFS9(ByVal WxStruct As WorldData.Weather.WeatherType, ByVal GlobalWrite As Boolean, ByVal elev As Single, ByVal MagVar As Single, Optional ByVal DisableHaze As Boolean = False) As FSUIPC_Structs.Store_Type
 
-        ' Any exception here, including missing Clouds or Layers, ends in the empty Catch, so the
-        ' function returns a default Store_Type.
+        ' Any exception here, including missing Layers, ends in the empty Catch, so the function
+        ' returns a default Store_Type. A clear sky (no Clouds) is encoded with no cloud layers.
+        If WxStruct.Clouds Is Nothing Then WxStruct.Clouds = New WorldData.Weather.CloudType() {}
         Try
             Dim Rtn As New FSUIPC_Structs.Store_Type, i As Integer
             Dim Crap As Integer

@@ -202,6 +202,41 @@ Public Class ASE_EngineTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' A station near the aircraft with a complete surface report but few upper layers, 1000 m above
+    ''' the stations around it: its cloud bases are taken to the nearest full station's ground on
+    ''' every pass, the same each time, and its stored report stays as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub ASE_Engine_CloudBasesStayTheSamePassAfterPass()
+        Setup("FSX")
+        StationWx("KASC", 40.2F, -99.5F, 15, 180, 10, 10)
+        Station.AddOrUpdateStation(New Station.StationStruct With {.ICAOID = "KASC", .Latitude = 40.2F, .Longitude = -99.5F, .ElevationM = 1000, .Name = "KASC", .StationType = Station.StationTypes.Airport})
+        Dim wx As Weather.WeatherType = Weather.GetPointData("KASC")
+        ReDim Preserve wx.Layers(5)
+        Weather.SetPointData(wx)
+        Dim sent As New List(Of String)
+        For i As Integer = 1 To 3
+            WritePass()
+            sent.Add(FSXSim.Observations("KASC"))
+        Next
+        Assert.Single(sent.Distinct())
+        Assert.Equal(3000, Weather.GetPointData("KASC").Clouds(0).BaseAltitudeFT)
+    End Sub
+
+    ''' <summary>A clear sky at the closest station reaches FS9 with the rest of its weather.</summary>
+    <Fact>
+    Public Sub ASE_Engine_FS9_ClearSkyIsWritten()
+        Setup("FS9")
+        For Each id As String In {"KASW", "KASE"}
+            Dim wx As Weather.WeatherType = Weather.GetPointData(id)
+            wx.Clouds = Nothing
+            Weather.SetPointData(wx)
+        Next
+        WritePass()
+        Assert.InRange(Written("FS9"), 10, 19)
+    End Sub
+
     <Fact>
     Public Sub ASE_Engine_ModeSwitch_ReachesTheSimulator()
         Setup("FSX")

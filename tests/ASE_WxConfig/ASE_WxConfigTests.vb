@@ -107,6 +107,18 @@ Public Class ASE_WxConfigTests
     End Sub
 
     <Fact>
+    Public Sub ASE_WxConfig_OpensWithNoWeatherHeld()
+        Start()
+        ' Before the first download (or with downloads off): no station holds a report.
+        Array.Clear(Weather.IndexedPointData, 0, Weather.IndexedPointData.Length)
+        If ASA_Data.mWxConfig IsNot Nothing Then ASA_Data.mWxConfig.Dispose()
+        ASA_Data.mWxConfig = Nothing
+        Dim w As Wx_Config_Control = OpenScreen("KSEA")
+        Assert.True(w.Visible)
+        Assert.Equal("KSEA", Ctl(Of Control)(w, "txt_StationID").Text)
+    End Sub
+
+    <Fact>
     Public Sub ASE_WxConfig_CloudAndWindLayerDialogs_UpdateListsAndMetar()
         Start()
         Observe("121853Z 27015KT 10SM BKN025 OVC080 12/08 Q1005")
