@@ -46,8 +46,9 @@ Public Class Graphics_Control
                 currInstalledCapturePath = ASA_Data.ASASnapshotPath & "\" & curInstalledCapture
             End If
 
-            ' Preselects the installed snapshot so the action buttons start enabled for it.
+            ' Preselects the installed snapshot and its folder so the action buttons start enabled for it.
             selectedCapture = curInstalledCapture
+            selectedCapturePath = currInstalledCapturePath
             lbl_installed_capture.Text = curInstalledCapture
 
         End If

@@ -37,17 +37,16 @@ Public Class Main_UI
     End Sub
     Private Sub btn_Import_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Import.Click
 
-        ' After an import only the alternate stays editable, so Process takes the branch that only
-        ' adds an alternate to the imported plan.
-        txtDeptID.Enabled = False
-        txtDestID.Enabled = False
-        txtAltID.Enabled = True
-
         OpenFileDialog1.InitialDirectory = mMyDocsPath
         OpenFileDialog1.Filter = "Plan files (*.pln)|*.pln"
         ' Clears the "OpenFileDialog1" name set in the designer.
         OpenFileDialog1.FileName = Nothing
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
+            ' After an import only the alternate stays editable, so Process takes the branch that only
+            ' adds an alternate to the imported plan.
+            txtDeptID.Enabled = False
+            txtDestID.Enabled = False
+            txtAltID.Enabled = True
             Dim PlnFilePathName As String
             PlnFilePathName = OpenFileDialog1.FileName
             getFpData(PlnFilePathName)

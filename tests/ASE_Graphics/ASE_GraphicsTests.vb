@@ -173,6 +173,28 @@ Public Class ASE_GraphicsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ASE_Graphics_ReassignAfterDelete_WritesTheInstalledSnapshot()
+        Dim host As Form = Nothing, sim As String = Nothing
+        Dim g As Graphics_Control = Start(host, sim)
+        Dim seen As New List(Of String)
+        Try
+            Silent(sim, "Kept", "Stormy")
+            Silent(sim, "Gone", "Stormy")
+            Ctl(Of TreeView)(g, "tv_capture").SelectedNode = Node(g, "Kept")
+            Click(g, "btn_install_capture")
+            Ctl(Of TreeView)(g, "tv_capture").SelectedNode = Node(g, "Gone")
+            Using Answer(seen, "Delete Snapshot|btn_OK", "Reassign Weather Influence|btn_OK||Clear")
+                Click(g, "btn_delete_capture")
+                Click(g, "btn_reassign_wxinf")
+            End Using
+            Assert.Equal("Clear", DraroFen_INIFile.ReadIni(sim & "Snapshots/Kept/snapshot.cfg", "Snapshot Config", "WxInf"))
+            Assert.Equal(2, seen.Count)
+        Finally
+            Finish(host)
+        End Try
+    End Sub
+
     ''' <summary>A capture taken as extended integration takes it, after the textures are set.</summary>
     Private Shared Sub Silent(ByVal sim As String, ByVal name As String, ByVal category As String)
         Texture(sim, "cloud1.bmp", name)

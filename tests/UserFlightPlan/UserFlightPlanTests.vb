@@ -128,6 +128,15 @@ Public Class UserFlightPlanTests
     End Sub
 
     <Fact>
+    Public Sub UserFlightPlan_ImportCancelled_ProcessesTypedPlan()
+        Dim f As Main_UI = NewForm()
+        Click(f, "btn_Clear")
+        Click(f, "btn_Import", "LZFC", "LZFA")
+        Assert.Equal("", Click(f, "btn_Process"))
+        Assert.Equal({"LZFC", "LZFA"}, FlightPlan.FlightPlanData.Waypoints.Take(2).Select(Function(w) w.ICAO))
+    End Sub
+
+    <Fact>
     Public Sub UserFlightPlan_CloseCancels()
         FlightPlan.FlightPlanCancelled = False
         Dim f As Main_UI = NewForm()
