@@ -366,8 +366,8 @@ Public Class Download_Control
             ' to two digits.
             ASA_WxDownload.Download_Global_Wx(dateCollectionArray(myLp).theDate, dateCollectionArray(myLp).theTime.ToString("0"))
             Dim myfilename As String
-            ' For 7 March 2015 at hour 6 this gives "<AppData>\Weather\2015-03-07_06Z.Wx".
-            myfilename = ASA_Data.ASAAppData & "\Weather\" & dateCollectionArray(myLp).theDate.ToString("yyyy-MM-dd") & "_" & dateCollectionArray(myLp).theTime.ToString("00") & "Z.Wx"
+            ' For 7 March 2015 at hour 6 this gives "<AppData>\Weather\2015-03-07_06Z.wx".
+            myfilename = ASA_Data.ASAAppData & "\Weather\" & dateCollectionArray(myLp).theDate.ToString("yyyy-MM-dd") & "_" & dateCollectionArray(myLp).theTime.ToString("00") & "Z.wx"
             ASA_FilesDB.Save_Weather_File(myfilename)
         Next
         ' The flag is set only after every file is saved, so the wait message stays open through

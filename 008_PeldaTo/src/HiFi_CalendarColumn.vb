@@ -33,7 +33,9 @@ Public Class HiFi_CalendarCell
     End Sub
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
-        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' Mono's text box cell would put its own editor in place of the calendar, and Mono's base
+        ' cell only checks that the grid has one, so there the text box cell is passed over.
+        If Type.GetType("Mono.Runtime") Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
         Dim ctl As HiFi_CalendarEditingControl = CType(DataGridView.EditingControl, HiFi_CalendarEditingControl)
         ' Rows may be added with the date as text, so the value is read through CDate.
         If Me.Value Is Nothing OrElse Not IsDate(Me.Value) Then

@@ -274,7 +274,7 @@ Public Class ASE_WxDataTests
             dc.ConfigureDownloadScreen()
             Dim grid As DataGridView = CType(Member(dc, "dgDownload"), DataGridView)
             Dim wxFolder As String = appData & "/Weather/"
-            For Each f As String In {"2025-01-20_06Z.Wx", "2025-07-15_18Z.Wx"}
+            For Each f As String In {"2025-01-20_06Z.wx", "2025-07-15_18Z.wx"}
                 If File.Exists(wxFolder & f) Then File.Delete(wxFolder & f)
             Next
 
@@ -286,7 +286,7 @@ Public Class ASE_WxDataTests
             Assert.Equal({"Invalid Date/Time selected"}, titles.ToArray())
             Assert.Null(Member(dc, "ManualDownloadThread"))
 
-            ' Offline history: two rows, each downloaded and saved as Weather\yyyy-MM-dd_HHZ.Wx.
+            ' Offline history: two rows, each downloaded and saved as Weather\yyyy-MM-dd_HHZ.wx.
             CType(Member(dc, "RadioButton2"), RadioButton).Checked = True
             Click(dc, "btn_add_row_Click")
             grid.Item(0, 0).Value = New Date(2025, 1, 20)
@@ -303,8 +303,8 @@ Public Class ASE_WxDataTests
             Loop
             Assert.False(worker.IsAlive)
             Assert.Contains("Historical Date/Time Activated", titles)
-            Assert.Contains("KSEA 200553Z", Text.Encoding.UTF8.GetString(ASA_WxDownload.LoadFileBinaryCompressed_Bytearr(wxFolder & "2025-01-20_06Z.Wx")))
-            Assert.Contains("KSEA 151753Z", Text.Encoding.UTF8.GetString(ASA_WxDownload.LoadFileBinaryCompressed_Bytearr(wxFolder & "2025-07-15_18Z.Wx")))
+            Assert.Contains("KSEA 200553Z", Text.Encoding.UTF8.GetString(ASA_WxDownload.LoadFileBinaryCompressed_Bytearr(wxFolder & "2025-01-20_06Z.wx")))
+            Assert.Contains("KSEA 151753Z", Text.Encoding.UTF8.GetString(ASA_WxDownload.LoadFileBinaryCompressed_Bytearr(wxFolder & "2025-07-15_18Z.wx")))
             Assert.False(CBool(ASA_Data.ASAOptions("AutomaticDownloads")))
             Assert.StartsWith("KSEA 151753Z", Weather.GetPointData("KSEA").SourceStrings.METAR)
 
@@ -328,6 +328,27 @@ Public Class ASE_WxDataTests
             ASA_Data.ActiveDateTime_Modifier = 0
             dc.Dispose()
             srv.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ASE_WxData_HistoryDownloadScreen_DatePickedInTheGrid()
+        Dim host As New Form
+        Dim dc As New Download_Control
+        host.Controls.Add(dc)
+        host.Show()
+        Try
+            dc.ConfigureDownloadScreen()
+            Dim grid As DataGridView = CType(Member(dc, "dgDownload"), DataGridView)
+            grid.CurrentCell = grid.Item(0, 0)
+            Assert.True(grid.BeginEdit(True))
+            Dim cal As PeldaTo.HiFi_CalendarEditingControl = Assert.IsType(Of PeldaTo.HiFi_CalendarEditingControl)(grid.EditingControl)
+            Assert.Equal(Now.ToUniversalTime.Date, cal.Value.Date)
+            cal.Value = New Date(2025, 7, 15)
+            Assert.True(grid.EndEdit())
+            Assert.Equal(New Date(2025, 7, 15), CDate(grid.Item(0, 0).Value))
+        Finally
+            host.Close()
         End Try
     End Sub
 End Class
