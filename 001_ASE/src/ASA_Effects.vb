@@ -210,6 +210,9 @@ Public Class ASA_Effects
 
         levelwx = ASA_Interpolation.NewGetInterpolatedWx(newthermaly.Lat, newthermaly.Lon, Nothing, False, False)
 
+        ' As for thermals: with no weather held there are no layers to read below.
+        If levelwx.Layers Is Nothing Then Exit Sub
+
         relblayer = 0
 
         'Use layer winds for entire layer
