@@ -281,8 +281,8 @@ Partial Public Class ASA_Engine
 
     ''' <summary>
     ''' The imagery thread (imt): while connected, renders the map image around the aircraft and
-    ''' writes the radar gauge image from it. The map screen's reference point and airplane setting
-    ''' are put back afterwards.
+    ''' writes the radar gauge image from it. The map screen's reference point, airplane setting
+    ''' and station tags (which its clicks are matched against) are put back afterwards.
     ''' </summary>
     Public Shared Sub ImageProc_Pass()
         If FS_Connected = False Or ASAMapImage Is Nothing Then Exit Sub
@@ -290,6 +290,7 @@ Partial Public Class ASA_Engine
             Dim lat As Single = ASAMapImage.RefLat
             Dim lon As Single = ASAMapImage.RefLon
             Dim plane As Boolean = ASAMapImage.DrawAirplane
+            Dim tags As ASA_Imagery.DataTagStruct = ASAMapImage.ActiveDTL
             Try
                 ASAMapImage.RefLat = FS_Latitude
                 ASAMapImage.RefLon = FS_Longitude
@@ -300,6 +301,7 @@ Partial Public Class ASA_Engine
                 ASAMapImage.RefLat = lat
                 ASAMapImage.RefLon = lon
                 ASAMapImage.DrawAirplane = plane
+                ASAMapImage.ActiveDTL = tags
             End Try
         End SyncLock
     End Sub

@@ -450,6 +450,9 @@ Public Class Download_Control
         If DLComplete Then
             Timer1.Enabled = False
             mymsg.Close()
+            ' Under Mono a Close() while the download's modal message is up is ignored; the timer
+            ' then tries again.
+            Timer1.Enabled = Not mymsg.IsDisposed
         End If
     End Sub
 

@@ -114,6 +114,30 @@ Public Class ASE_MapTests
         pop.Close()
     End Sub
 
+    <Fact>
+    Public Sub ASE_Map_ImageryPass_ClicksStillMatchTheView()
+        Dim m As Map_Control = OpenMapOn("KOLM")
+        Dim gauge As String = ASA_FilesClass.GetFSPrivateDataPath(False) & "ASAMapImage.jpg"
+        If File.Exists(gauge) Then File.Delete(gauge)
+        ' The imagery thread's pass, with the aircraft at KSEA, renders the gauge image around it.
+        Dim sea As Station.StationStruct = Station.StationLookup("KSEA")
+        Dim d As Type = GetType(ASA_Data)
+        d.GetField("FS_Latitude", ASEStart.Flags).SetValue(Nothing, CDbl(sea.Latitude))
+        d.GetField("FS_Longitude", ASEStart.Flags).SetValue(Nothing, CDbl(sea.Longitude))
+        d.GetField("FS_Connected", ASEStart.Flags).SetValue(Nothing, True)
+        Try
+            ASA_Engine.ImageProc_Pass()
+        Finally
+            d.GetField("FS_Connected", ASEStart.Flags).SetValue(Nothing, False)
+        End Try
+        Assert.True(File.Exists(gauge))
+        ' A click at the centre of the screen's view still opens KOLM's popup.
+        Invoke(m, "pic_map_MouseClick", Nothing, New MouseEventArgs(MouseButtons.Left, 1, 306, 248, 0))
+        Dim pop As MapPopUp_Dialog = CType(Ctl(m, "mPopUp"), MapPopUp_Dialog)
+        Assert.StartsWith("KOLM - ", pop.IDString)
+        pop.Close()
+    End Sub
+
     ''' <summary>The finder's result list as station ids (each row is "n: METAR").</summary>
     Private Shared Function Found(ByVal f As Wx_Finder_Control, ByVal prefix As String, ByVal ParamArray combos() As Integer) As String()
         Dim names() As String = {"cbo_precip_type", "cbo_precip_intensity", "cbo_wind_speed", "cbo_visibility", "cbo_cloud_ceiling", "cbo_thunderstorms"}

@@ -250,8 +250,8 @@ Public Class ASE_WxDataTests
         Dim srv As WxServer.WxServer = StartServer()
         Dim titles As New List(Of String)
         Dim closing As Boolean = True
-        ' Answers the screen's message boxes with OK, noting their titles: the modal ones on this
-        ' thread and on its download thread.
+        ' Answers the screen's message boxes with OK after a second, as a user reads them, noting
+        ' their titles: the modal ones on this thread and on its download thread.
         Dim closer As New Threading.Thread(Sub()
                                                Do While closing
                                                    Try
@@ -260,6 +260,7 @@ Public Class ASE_WxDataTests
                                                                SyncLock titles
                                                                    If Not titles.Contains(f.Title) Then titles.Add(f.Title)
                                                                End SyncLock
+                                                               Threading.Thread.Sleep(1000)
                                                                f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
                                                            End If
                                                        Next
@@ -303,6 +304,14 @@ Public Class ASE_WxDataTests
             Loop
             Assert.False(worker.IsAlive)
             Assert.Contains("Historical Date/Time Activated", titles)
+            ' Once that message is answered, the wait box is closed.
+            Dim waitBox As Func(Of Boolean) = Function() Application.OpenForms.OfType(Of PeldaTo.HiFi_Util_Msg)().Any(Function(f) f.Title = "Please Wait" And f.Visible)
+            t = Now.AddSeconds(3)
+            Do While waitBox() And Now < t
+                Application.DoEvents()
+                Threading.Thread.Sleep(50)
+            Loop
+            Assert.False(waitBox())
             Assert.Contains("KSEA 200553Z", Text.Encoding.UTF8.GetString(ASA_WxDownload.LoadFileBinaryCompressed_Bytearr(wxFolder & "2025-01-20_06Z.wx")))
             Assert.Contains("KSEA 151753Z", Text.Encoding.UTF8.GetString(ASA_WxDownload.LoadFileBinaryCompressed_Bytearr(wxFolder & "2025-07-15_18Z.wx")))
             Assert.False(CBool(ASA_Data.ASAOptions("AutomaticDownloads")))
