@@ -121,8 +121,10 @@ Public Class ASE_EngineTests
         FSXSim.Running = True : FS9Sim.Running = True
         If ASA_SimEvents.mConnect IsNot Nothing Then ASA_SimEvents.mConnect.FSClose()
         ASA_SimEvents.mConnect = Nothing
-        Place(40.4, -99.0)
-        If Not connect Then Return dir
+        If Not connect Then
+            Place(40.4, -99.0)
+            Return dir
+        End If
         ASA_SimEvents.mConnect = New ZalnoBex.Sim_Main(version, dir)
         ASA_UpdateProcs.Attempt_SimConnect_Connection()
         Place(40.4, -99.0)
