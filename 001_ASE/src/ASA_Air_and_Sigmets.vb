@@ -90,7 +90,7 @@ Public Class ASA_Air_and_Sigmets
                             Dim distance As Int32
                             ' Moves trailing non-digits into directionstring in their original
                             ' order, so "20NNW " gives "NNW " and leaves "20".
-                            While IsNumeric(rangestring.Substring(rangestring.Length - 1)) = False
+                            While rangestring.Length > 0 AndAlso IsNumeric(rangestring.Substring(rangestring.Length - 1)) = False
                                 directionstring = rangestring.Substring(rangestring.Length - 1) & directionstring
                                 rangestring = rangestring.Substring(0, rangestring.Length - 1)
                             End While
