@@ -124,11 +124,11 @@ Public Class ASA_Effects
 
         Select Case intensity
             Case Is <= 0
-                ' The factor scales the absolute top altitude, not the depth above BaseAlt. For
-                ' example, a top of 5000 × 0.5 gives 2500, which can be at or below the base.
-                NewThermal.UpperAlt = NewThermal.UpperAlt * 0.2
+                ' In these two bands the factor scales the depth above BaseAlt, so the top stays
+                ' above the base. For example, a depth of 4000 × 0.5 gives 2000.
+                NewThermal.UpperAlt = NewThermal.BaseAlt + (NewThermal.UpperAlt - NewThermal.BaseAlt) * 0.2
             Case 1 To 10
-                NewThermal.UpperAlt = NewThermal.UpperAlt * 0.5
+                NewThermal.UpperAlt = NewThermal.BaseAlt + (NewThermal.UpperAlt - NewThermal.BaseAlt) * 0.5
             Case 11 To 20
                 NewThermal.UpperAlt = NewThermal.UpperAlt * 1
             Case Is >= 21
@@ -400,7 +400,7 @@ Public Class ASA_Effects
         Dim maxstrength As Integer
 
         ' With Decay 1, levellingrange is 11 and maxstrength is 80. At 5 % into a 400 fpm thermal
-        ' this gives 400 × 5 × 11 / 100 = 220.
+        ' this gives 400 × 5 / 11, about 182.
         levellingrange = 1 + (10 * thisthermal.Decay)
         maxstrength = 100 - (20 * thisthermal.Decay)
 
@@ -408,8 +408,8 @@ Public Class ASA_Effects
             Case Is < 0
                 realstrength = 0
             Case 0 To levellingrange
-                realstrength = realstrength * (realpercentinthermal * levellingrange / 100)
-            Case maxstrength To levellingrange
+                realstrength = realstrength * (realpercentinthermal / levellingrange)
+            Case maxstrength To 100
                 realstrength = realstrength * (1 - ((realpercentinthermal - maxstrength) * (100 / (100 - maxstrength)) / 100))
         End Select
 
