@@ -25,7 +25,7 @@ Public Class ASA_Engine
         SEM_FAILCRITICALERRORS = &H1
         SEM_NOALIGNMENTFAULTEXCEPT = &H4
         SEM_NOGPFAULTERRORBOX = &H2
-        SEM_NOOPERNFILEERRORBOX = &H8
+        SEM_NOOPERNFILEERRORBOX = &H8000
     End Enum
 #End Region
 
@@ -188,6 +188,7 @@ Public Class ASA_Engine
             DraroFen_Logging.LogMessage(ASAAppData, "Additional stations database load compete for " & StCtr.ToString & " stations", "ASE_Log.txt", False, True)
 
         Catch ex As Exception
+            If LoadFileNum > 0 Then FileClose(LoadFileNum)
             DraroFen_Logging.LogMessage(ASAAppData, "Additional stations database load error: " & ex.Message, "ASE_Log.txt", False, True)
         End Try
 
@@ -557,7 +558,7 @@ Public Class ASA_Engine
 
             ctr += 1
 
-            If wxt.IsAlive Then ThreadNotClosed = False
+            If wxt IsNot Nothing Then If wxt.IsAlive Then ThreadNotClosed = False
             If ThreadNotClosed = True Then If syt IsNot Nothing Then If syt.IsAlive Then ThreadNotClosed = False
             If ThreadNotClosed = True Then If dlt IsNot Nothing Then If dlt.IsAlive Then ThreadNotClosed = False
             If ThreadNotClosed = True Then If dlw IsNot Nothing Then If dlw.IsAlive Then ThreadNotClosed = False
@@ -580,29 +581,29 @@ Public Class ASA_Engine
             DraroFen_Logging.LogMessage(ASAAppData, "ASE threads not all closed forcing abort on live threads...", "ASE_Log.txt", False, True)
 
             'if thread not closed, forceably close it, unfortunately wxt does not close until it is ready
-            If wxt.IsAlive Then wxt.Abort()
+            If wxt IsNot Nothing AndAlso wxt.IsAlive Then wxt.Abort()
             If wxt IsNot Nothing Then wxt = Nothing
-            If syt.IsAlive Then syt.Abort()
+            If syt IsNot Nothing AndAlso syt.IsAlive Then syt.Abort()
             If syt IsNot Nothing Then syt = Nothing
-            If dlt.IsAlive Then dlt.Abort()
+            If dlt IsNot Nothing AndAlso dlt.IsAlive Then dlt.Abort()
             If dlt IsNot Nothing Then dlt = Nothing
-            If dlw.IsAlive Then dlw.Abort()
+            If dlw IsNot Nothing AndAlso dlw.IsAlive Then dlw.Abort()
             If dlw IsNot Nothing Then dlw = Nothing
-            If syn.IsAlive Then syn.Abort()
+            If syn IsNot Nothing AndAlso syn.IsAlive Then syn.Abort()
             If syn IsNot Nothing Then syn = Nothing
-            If voc.IsAlive Then voc.Abort()
+            If voc IsNot Nothing AndAlso voc.IsAlive Then voc.Abort()
             If voc IsNot Nothing Then voc = Nothing
-            If gst.IsAlive Then gst.Abort()
+            If gst IsNot Nothing AndAlso gst.IsAlive Then gst.Abort()
             If gst IsNot Nothing Then gst = Nothing
-            If tft.IsAlive Then tft.Abort()
+            If tft IsNot Nothing AndAlso tft.IsAlive Then tft.Abort()
             If tft IsNot Nothing Then tft = Nothing
-            If wts.IsAlive Then wts.Abort()
+            If wts IsNot Nothing AndAlso wts.IsAlive Then wts.Abort()
             If wts IsNot Nothing Then wts = Nothing
-            If imt.IsAlive Then imt.Abort()
+            If imt IsNot Nothing AndAlso imt.IsAlive Then imt.Abort()
             If imt IsNot Nothing Then imt = Nothing
-            If omt.IsAlive Then omt.Abort()
+            If omt IsNot Nothing AndAlso omt.IsAlive Then omt.Abort()
             If omt IsNot Nothing Then omt = Nothing
-            If scq.IsAlive Then scq.Abort()
+            If scq IsNot Nothing AndAlso scq.IsAlive Then scq.Abort()
             If scq IsNot Nothing Then scq = Nothing
         End If
 
@@ -901,7 +902,7 @@ Public Class ASA_Engine
         Try
             ' The exe name is joined to the path with no separator, so the path must end with "\".
             ' An fsVersion other than FSX or FS9 leaves FileName empty, Start throws, and the
-            ' empty Catch ends the launch with no message.
+            ' Catch restores the working directory and reports the failure.
             Dim FSV As New Process
             Select Case fsVersion
                 Case "FSX"
@@ -919,7 +920,9 @@ Public Class ASA_Engine
             Directory.SetCurrentDirectory(ASAAppPath)
 
         Catch ex As Exception
-
+            Directory.SetCurrentDirectory(ASAAppPath)
+            DraroFen_Logging.LogMessage(ASAAppData, "Unable to start " & fsVersion & ": " & ex.Message, "ASE_Log.txt", False, True)
+            MessageBox.Show("Unable to start " & fsVersion & ": " & ex.Message)
         End Try
     End Sub
 
@@ -1066,6 +1069,12 @@ Public Class ASA_Engine
 
                 'free graphic
                 grDest.Dispose()
+                FontSmall.Dispose()
+                FontLarge.Dispose()
+                brush1.Dispose()
+                brush2.Dispose()
+                brushbackground.Dispose()
+                brushOn.Dispose()
 
                 'reduce image to 16
                 Bmp16 = BMP8.Clone(destRect, System.Drawing.Imaging.PixelFormat.Format16bppRgb565)
