@@ -22,12 +22,12 @@ Public Class ASA_FilesDB
         'Ensure wxmapping.bin file is ok...
         sFSRoot = ASA_FilesClass.GetFSPath(False)
         sweatherBinFile = sFSRoot & "Weather\wxmapping.bin"
-        ' The mapping file must already exist here, because FileInfo.Length throws on a missing
-        ' file and nothing in this method catches it.
+        ' A missing mapping file is skipped here, because FileInfo.Length throws on a missing
+        ' file.
         fWeatherBin = New FileInfo(sweatherBinFile)
         ' Any file shorter than 400000 bytes is treated as damaged and overwritten in place, with
         ' no backup kept.
-        If fWeatherBin.Length < 400000 Then
+        If fWeatherBin.Exists AndAlso fWeatherBin.Length < 400000 Then
             'Original file corrupt from fs2000-2004 bug
             FileCopy(ASA_Data.ASAAppPath & "\SimConnectFiles\wxmapping.bin", sweatherBinFile)
             Call LogMessage(ASA_Data.ASAAppData, "Restored Corrupt wxmapping.bin file: ", "ASE_Log.txt", False, True)
@@ -436,6 +436,7 @@ Public Class ASA_FilesDB
                 reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\DraroFen\XGraphics", False)
                 'current install location in HKCU
                 xgFolder = CType(reg.GetValue("Install_Path", "NONE"), String)
+                reg.Close()
             Catch ex As Exception
                 ' A missing key leaves reg as Nothing, so GetValue throws and lands here.
                 xgFolder = "NONE"
