@@ -540,6 +540,7 @@ Public Class ASA_Imagery
                                             End If
                                         End If
                                         g.DrawImage(FirstImage, New RectangleF(ipx - (newsize.Width / 2), ipy - (newsize.Height / 2), newsize.Width, newsize.Height))
+                                        FirstImage.Dispose()
 
                                     End If
                                 End If
@@ -583,7 +584,9 @@ Public Class ASA_Imagery
                     Else
                         If inDT.Image IsNot Nothing Then
                             If inDT.TypeTag = TagTypeList.WindTarget And Toggle_Winds = True Then
-                                g.DrawImage(Free_Rotate(inDT.Image, inDT.Items(BMRot).ForceRotate), New RectangleF(ipx - (inDT.Image.Width / 2), ipy - (inDT.Image.Height / 2), inDT.Image.Width, inDT.Image.Height))
+                                Dim WindArrow As Bitmap = Free_Rotate(inDT.Image, inDT.Items(BMRot).ForceRotate)
+                                g.DrawImage(WindArrow, New RectangleF(ipx - (inDT.Image.Width / 2), ipy - (inDT.Image.Height / 2), inDT.Image.Width, inDT.Image.Height))
+                                WindArrow.Dispose()
                             ElseIf ((Toggle_Stations = True And inDT.TypeTag = TagTypeList.WxStation) Or (Toggle_Airports = True And inDT.TypeTag = TagTypeList.Airport) Or (Toggle_VORNDBs = True And inDT.TypeTag = TagTypeList.VOR) Or (Toggle_VORNDBs = True And inDT.TypeTag = TagTypeList.NDB) Or (Toggle_METREPs = True And inDT.TypeTag = TagTypeList.Pireps)) Then
                                 If inDT.Items(BMRot).NoDataStation Then
                                     g.DrawImage(inDT.BackupImage, New RectangleF(ipx - (inDT.BackupImage.Width / 2), ipy - (inDT.BackupImage.Height / 2), inDT.BackupImage.Width, inDT.BackupImage.Height))
@@ -649,6 +652,7 @@ Public Class ASA_Imagery
                             newpoint.Y = newpoint.Y + 1
                             lineDrawer.Width = 3
                             g.DrawLine(lineDrawer, starter, newpoint)
+                            lineDrawer.Dispose()
                             lineDrawer = New Pen(Color.Yellow)
                             lineDrawer.Width = 3
                             starter.X = starter.X - 1
@@ -656,6 +660,7 @@ Public Class ASA_Imagery
                             newpoint.X = newpoint.X - 1
                             newpoint.Y = newpoint.Y - 1
                             g.DrawLine(lineDrawer, starter, newpoint)
+                            lineDrawer.Dispose()
                         End If
                         ' SIGMET points are shifted one pixel and collected in item order as the
                         ' polygon's vertices. RenderedPosition is overwritten with the shifted
@@ -753,7 +758,7 @@ Public Class ASA_Imagery
                                     LFSTYLE = FontStyle.Regular
                                 End If
                                 Dim FontC As Font
-                                FontC = New Font(System.Drawing.FontFamily.GenericSansSerif, inLabelSize, FontStyle.Regular, GraphicsUnit.Pixel)
+                                FontC = New Font(System.Drawing.FontFamily.GenericSansSerif, inLabelSize, LFSTYLE, GraphicsUnit.Pixel)
 
                                 Dim lbb As Brush = Nothing
                                 If inDT.Items(BMRot).LabelBrush IsNot Nothing Then
@@ -768,6 +773,7 @@ Public Class ASA_Imagery
                                 g.DrawString(inDT.Items(BMRot).Label, FontC, inDT.LabelHighLightBrush, lastpoints(BMRot).X + 9, lastpoints(BMRot).Y - (FontC.Size / 2) + 1)
 
                                 g.DrawString(inDT.Items(BMRot).Label, FontC, lbb, lastpoints(BMRot).X + 8, lastpoints(BMRot).Y - (FontC.Size / 2))
+                                FontC.Dispose()
                             Next
                         End If
                     End If
@@ -1490,6 +1496,7 @@ Public Class ASA_Imagery
         ' having already covered this tile's part of the view.
         If TileFile <> LastFile Then
             TileBMP.Dispose()
+            g.Dispose()
             TileBMP = Image.FromStream(IO.File.OpenRead(rootfolder & TileFile))
             If DoItSlow Then
                 System.Threading.Thread.Sleep(300)
@@ -1522,6 +1529,7 @@ Public Class ASA_Imagery
 
         If TileFile <> LastFile Then
             TileBMP.Dispose()
+            g.Dispose()
             TileBMP = Image.FromStream(IO.File.OpenRead(rootfolder & TileFile))
             If DoItSlow Then
                 System.Threading.Thread.Sleep(300)
@@ -1551,6 +1559,7 @@ Public Class ASA_Imagery
 
         If TileFile <> LastFile Then
             TileBMP.Dispose()
+            g.Dispose()
             TileBMP = Image.FromStream(IO.File.OpenRead(rootfolder & TileFile))
             If DoItSlow Then
                 System.Threading.Thread.Sleep(300)
@@ -1570,13 +1579,13 @@ Public Class ASA_Imagery
     ''' Converts a click to coordinates using the size the click was measured in, which the caller
     ''' passes and need not be ThisImage's size. At 612 by 495 and Range 500 that is 8.33/495 =
     ''' 0.0168 degrees per pixel vertically and 0.0136 horizontally, so a click at (306, 0) gives a
-    ''' latitude offset of -247.5 × 0.0168 = -4.17.
+    ''' latitude offset of 247.5 × 0.0168 = 4.17.
     ''' </summary>
     Public Function Get_Coords_From_Clickspot(ByVal x As Integer, ByVal y As Integer, ByVal imagewidth As Integer, ByVal imageheight As Integer) As LLFuncs.LLCoords
         Dim latperpixel As Single = (Range / 60) / imageheight
         Dim lonperpixel As Single = (Range / 60) / imagewidth
         Dim LatDiff, LonDiff As Single
-        LatDiff = ((y - imageheight / 2) * latperpixel)
+        LatDiff = ((imageheight / 2 - y) * latperpixel)
         LonDiff = ((x - imagewidth / 2) * lonperpixel)
         Dim cent As LLFuncs.LLCoords = Nothing
         cent.latitude = RefLat
