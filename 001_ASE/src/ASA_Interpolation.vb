@@ -438,7 +438,7 @@ Public Class ASA_Interpolation
                         AndAlso wl > 2 _
                         AndAlso (1 - (tempfinal / tempal)) > clamp Then
                     tempfinal = tempal - (tempal * clamp)
-                    If 1 - (tempfinal / tempal) > clamp * 2 Then
+                    If 1 - ((tempcalc / divcount) / tempal) > clamp * 2 Then
                         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, _
                         "Interpolation Notice: " & StationID & " - Max temp viariance in weighted data exceeded, setting layer " & wl.ToString & " to " & tempfinal.ToString("0.000") & " vs. " & (tempcalc / divcount).ToString("0.000"), "ASE_Log.txt", False, True)
                     End If
@@ -1370,7 +1370,7 @@ Public Class ASA_Interpolation
 
         Dim Visibility As String = Nothing
         If sm = False Then
-            If inwx.VisibilitySM = 10.1 Then 'setting nonspecific on weather type returns 10.1 to trigger this
+            If inwx.VisibilitySM = 10.1F Then 'setting nonspecific on weather type returns 10.1 to trigger this
                 Visibility = "9999"
             Else
                 Visibility = AvMath.Conversion.SMToMeters(inwx.VisibilitySM).ToString("0000")
