@@ -69,8 +69,8 @@ Public Class ASA_Options
     End Sub
     Public Sub SaveConfigFile()
         If Not pConfigFilePath Is Nothing Then
+            Dim i As Integer = FreeFile()
             Try
-                Dim i As Integer = FreeFile()
                 ' Replaces the whole configuration file with these three keys.
                 FileOpen(i, pConfigFilePath, OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
                 PrintLine(i, "//ASE Configuration File")
@@ -80,15 +80,16 @@ Public Class ASA_Options
                 PrintLine(i, "CurrOptionsFile=" & currOptionsFile)
                 FileClose(i)
             Catch ex As Exception
-
+                FileClose(i)
+                LogMessage(ASAAppData, "Error saving configuration: " & ex.Message, "ASE_Log.txt", False, True)
             End Try
         End If
     End Sub
     Public Sub SaveOptions()
         If Not pOptionsFilePath Is Nothing And currOptionsFile IsNot Nothing Then
             If Not pOptions Is Nothing Then
+                Dim i As Integer = FreeFile()
                 Try
-                    Dim i As Integer = FreeFile()
                     ' OpenMode.Output replaces the whole file, so comment lines or other sections
                     ' in it are lost on save.
                     FileOpen(i, pOptionsFilePath & "\" & currOptionsFile & ".cfg", OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
@@ -102,7 +103,8 @@ Public Class ASA_Options
                     Next
                     FileClose(i)
                 Catch ex As Exception
-
+                    FileClose(i)
+                    LogMessage(ASAAppData, "Error saving options: " & ex.Message, "ASE_Log.txt", False, True)
                 End Try
             End If
         End If
@@ -279,10 +281,11 @@ Public Class ASA_Options
         Return False
     End Function
     Sub LoadActiveItems()
+        Dim aKey As Microsoft.Win32.RegistryKey = Nothing
         Try
             'open the HKEY_CURRENT_USER and see if the registry key for settings exists. If so, 
             'stuff in the last values used saved previously, otherwise leave them as is.
-            Dim aKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\HiFi\ASE\ActiveSettings", False) 'false so readonly
+            aKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\HiFi\ASE\ActiveSettings", False) 'false so readonly
             ' If the key does not exist, aKey is Nothing and this throws. The Catch then leaves
             ' every setting as it is.
             Dim xval As Int32 = aKey.GetValue("WindowPosX", 0)
@@ -390,6 +393,10 @@ Public Class ASA_Options
             tog = CInt(aKey.GetValue("MapGamma", 0))
         Catch ex As Exception
 
+        Finally
+            If aKey IsNot Nothing Then
+                aKey.Close()
+            End If
         End Try
     End Sub
 End Class
