@@ -52,7 +52,7 @@ Public Class ASA_Paths
             End If
         Catch e As Exception
             ' Any read failure falls back to rebuilding the default config and options files.
-            CheckConfigsStatus(True)
+            CheckConfigsStatus(False)
         End Try
     End Sub
 
@@ -82,10 +82,10 @@ Public Class ASA_Paths
     End Sub
 
     Public Shared Sub CreateDefaultOptionsFile(ByVal filename As String)
+        Dim opsfile As Integer = FreeFile()
         Try
-            Dim opsfile As Integer = FreeFile()
             ' OpenMode.Output replaces any existing file. Errors, such as a missing Options
-            ' folder, are swallowed, so the file may not exist afterwards.
+            ' folder, are passed to the caller after the file is closed.
             FileOpen(opsfile, ASAAppData & "\Options\" & filename & ".cfg", OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
             PrintLine(opsfile, "[Options]")
             PrintLine(opsfile, "FSVersion=" & fsVersion)
@@ -139,6 +139,8 @@ Public Class ASA_Paths
             ' Close the file.
             FileClose(opsfile)
         Catch e As Exception
+            FileClose(opsfile)
+            Throw
         End Try
     End Sub
 
@@ -156,6 +158,7 @@ Public Class ASA_Paths
             ' Close the file.
             FileClose(optionsfile)
         Catch e As Exception
+            Throw
         End Try
     End Sub
 
