@@ -90,11 +90,12 @@ Public Class ASA_Smoothing
         Dim stationDist As Single
         ' Integer assignment rounds waypointDist / 10 to nearest even, then one more station is
         ' added when there is a remainder. For example, 23 gives 2 + 1 = 3 stations 7.67 apart,
-        ' and 27 gives 3 + 1 = 4 stations. A leg of 5 or less gives count 0 and no stations.
+        ' and 27 gives 3 + 1 = 4 stations. A leg of 5 or less gives count 0, raised to one station.
         Dim count As Integer = CSng(waypointDist / 10)
         If waypointDist > 10 And waypointDist Mod 10 > 0 Then
             count = count + 1
         End If
+        If count < 1 Then count = 1
         stationDist = waypointDist / count
         ' Converts the spacing to radians of arc, treating the distance as nautical miles (one
         ' minute of arc each; 10800 minutes span pi radians).
@@ -117,7 +118,7 @@ Public Class ASA_Smoothing
             Try
                 lat2 = Math.Asin(Math.Sin(lat1) * Math.Cos(d) + Math.Cos(lat1) * Math.Sin(d) * Math.Cos(radiancourseREQ))
                 dlon = Math.Atan2(Math.Sin(radiancourseREQ) * Math.Sin(d) * Math.Cos(lat1), Math.Cos(d) - Math.Sin(lat1) * Math.Sin(lat2))
-                lon2 = lon1 - dlon + pi Mod (2 * pi) - pi
+                lon2 = Math.IEEERemainder(lon1 - dlon, 2 * pi)
             Catch ex As Exception
             End Try
 
@@ -170,7 +171,7 @@ Public Class ASA_Smoothing
         lon1 = currlon / 57.29577951
         lat2 = Math.Asin(Math.Sin(lat1) * Math.Cos(d) + Math.Cos(lat1) * Math.Sin(d) * Math.Cos(radianleftCourse))
         dlon = Math.Atan2(Math.Sin(radianleftCourse) * Math.Sin(d) * Math.Cos(lat1), Math.Cos(d) - Math.Sin(lat1) * Math.Sin(lat2))
-        lon2 = lon1 - dlon + pi Mod (2 * pi) - pi
+        lon2 = Math.IEEERemainder(lon1 - dlon, 2 * pi)
         currlat = lat2 * 57.29577951
         currlon = lon2 * 57.29577951
         If currlon < 1 Then
@@ -206,7 +207,7 @@ Public Class ASA_Smoothing
         lon1 = currlon / 57.29577951
         lat2 = Math.Asin(Math.Sin(lat1) * Math.Cos(d) + Math.Cos(lat1) * Math.Sin(d) * Math.Cos(radianRightCourse))
         dlon = Math.Atan2(Math.Sin(radianRightCourse) * Math.Sin(d) * Math.Cos(lat1), Math.Cos(d) - Math.Sin(lat1) * Math.Sin(lat2))
-        lon2 = lon1 - dlon + pi Mod (2 * pi) - pi
+        lon2 = Math.IEEERemainder(lon1 - dlon, 2 * pi)
         currlat = lat2 * 57.29577951
         currlon = lon2 * 57.29577951
         If currlon < 1 Then
@@ -312,7 +313,7 @@ Public Class ASA_Smoothing
             ' example, 200 and 260 give plus or minus 30 degrees around the reported direction.
             Dim high_brg As Integer = thiswx.Layers(layer).VariableTLow + 500
             Dim low_brg As Integer = thiswx.Layers(layer).VariableTHigh + 500
-            Dim varrange As Integer = Math.Abs(low_brg - high_brg) / 2
+            Dim varrange As Integer = ((low_brg - high_brg + 360) Mod 360) / 2
             Dim randvar As Integer = ASA_Synthesis.SynRand.Next(0 - varrange, varrange + 1)
             sTargWindDir = sTargWindDir + randvar
             If sTargWindDir > 359.0 Then sTargWindDir -= 360.0
@@ -333,7 +334,7 @@ Public Class ASA_Smoothing
             End If
         End If
 
-        If CBool(ASA_Data.ASAOptions("DisableWindsAloft")) And ASA_Data.FS_Altitude - MetersToFeet(CInt(ASA_Data.FS_GroundAltitude)) > 2000 Then
+        If CBool(ASA_Data.ASAOptions("DisableWindsAloft")) And ASA_Data.FS_Altitude - ASA_Data.FS_GroundAltitude > 2000 Then
             sTargWindSpeed = 0
             sTargWindDir = 0
         End If
@@ -410,7 +411,7 @@ Public Class ASA_Smoothing
                 tempang += dir_maint_rate
             End If
             If tempang < 0 Then tempang = tempang + 360
-            If tempang > 359 Then tempang = tempang - 360
+            If tempang >= 360 Then tempang = tempang - 360
             sLastWindDir = tempang
         Else
             sLastWindDir = sTargWindDir
@@ -480,9 +481,9 @@ Public Class ASA_Smoothing
 
         End Select
 
-        ' vctr starts at 0, so the first interpolation happens on the sixth call and then every
-        ' sixth call after that.
-        If vctr >= vlmt Then
+        ' The first call interpolates at once; vctr then restarts at 0, so interpolation repeats
+        ' every sixth call after that.
+        If vctr >= vlmt Or firstsetv Then
             vctr = 0
             wx = ASA_Interpolation.NewGetInterpolatedWx(CSng(ASA_Data.FS_Latitude), CSng(ASA_Data.FS_Longitude), WorldData.Station.ClosestStations.Closest.ICAOID, False, False)
             delta_t = wx.VisibilitySM

@@ -260,6 +260,10 @@ Public Class ASE_EngineTests
         Place(40.97, -99.0)
         ASA_Data.ForcedScanRange = 100
         ASA_UpdateProcs.Update_ClosestStation()
+        ' The first visibility call already aims at the weather, not at zero.
+        ASA_Smoothing.firstsetv = True : ASA_Smoothing.sTargVisSM = 0
+        ASA_Smoothing.DVC_Process()
+        Assert.True(ASA_Smoothing.sTargVisSM > 0)
         ASA_Smoothing.firstset = False : ASA_Smoothing.firstsetv = False
         ASA_Smoothing.sLastWindSpeed = 0 : ASA_Smoothing.sLastVisSM = 30 : ASA_Smoothing.sTargVisSM = 30
         For i As Integer = 1 To 6
