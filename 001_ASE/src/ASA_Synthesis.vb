@@ -593,7 +593,7 @@ Public Class ASA_Synthesis
     ByVal to_CBThicknessMinFT As Integer, _
     ByVal to_CBThicknessMaxFT As Long) As WeatherType
         If inwx.Clouds Is Nothing = False Then
-            Dim subrand As New Random
+            Dim subrand As Random = SynRand
             Dim inlayer As Long
             For inlayer = 0 To UBound(inwx.Clouds)
                 Select Case inwx.Clouds(inlayer).TypeCloud
@@ -901,24 +901,26 @@ Public Class ASA_Synthesis
             For inlayer = 0 To UBound(inwx.Clouds)
                 ' Estimates the temperature at the cloud base as the surface temperature minus 2
                 ' degrees per 1000 ft. For example, 10 degrees at a 3000 ft base gives 4, which is
-                ' a 50 percent chance. Layers(0) must exist whenever clouds do.
-                Dim icingtemp As Single = inwx.Layers(0).Temperature - ((inwx.Clouds(inlayer).BaseAltitudeFT / 1000) * 2)
+                ' a 50 percent chance. With no wind layers there is no estimate and no
+                ' temperature-based chance.
+                Dim icingtemp As Single = Single.NaN
+                If Not inwx.Layers Is Nothing Then icingtemp = inwx.Layers(0).Temperature - ((inwx.Clouds(inlayer).BaseAltitudeFT / 1000) * 2)
                 Dim icingpercent As Integer = 0
-                ' Values between -1 and 0, and values below -5, match no range and get no icing.
+                ' Values below -5 match no range and get no icing.
                 Select Case icingtemp
                     Case Is > 5
                         icingpercent = 0
                     Case 0 To 5
                         icingpercent = 5
-                    Case -5 To -1
+                    Case -5 To 0
                         icingpercent = 7
                     Case Else
                         icingpercent = 0
                 End Select
 
-                If inwx.Clouds(0).TypeCloud = CloudFeature.Cumulonimbus Then icingpercent = 10 'Thunderstorms and icing go hand in hand, with supercooled water porcupining in the updrafts and extreme thermal cooling
+                If inwx.Clouds(inlayer).TypeCloud = CloudFeature.Cumulonimbus Then icingpercent = 10 'Thunderstorms and icing go hand in hand, with supercooled water porcupining in the updrafts and extreme thermal cooling
 
-                If inwx.Clouds(0).TypeCloud = CloudFeature.Cirrus Then icingpercent = 0 'cirrus of any kind is ice
+                If inwx.Clouds(inlayer).TypeCloud = CloudFeature.Cirrus Then icingpercent = 0 'cirrus of any kind is ice
                 If icingpercent >= subrand.Next(1, 11) Then
 
                     Dim MinLevel As Integer = 0
@@ -1133,7 +1135,7 @@ Public Class ASA_Synthesis
 
 
     Public Shared Function Extend_Metar_Maximum(ByVal inwx As WeatherType) As WeatherType
-        Dim subrand As New Random
+        Dim subrand As Random = SynRand
 
         ' Only a visibility of exactly 10 is replaced, with a whole number from 20 to 50.
         ' Apply_Min_Max_Visibility runs afterwards and may clamp it again.
@@ -1301,7 +1303,7 @@ Public Class ASA_Synthesis
         If Not inwx.Clouds Is Nothing Then
             Dim inlayer As Integer
             For inlayer = 0 To UBound(inwx.Clouds)
-                If inwx.Clouds(inlayer).BaseAltitudeFT > 250000 Then
+                If inwx.Clouds(inlayer).BaseAltitudeFT > 25000 Then
                     If inwx.Clouds(inlayer).TypeCloud = 9 Then
                         inwx.Clouds(inlayer).TypeCloud = 1
                     End If
