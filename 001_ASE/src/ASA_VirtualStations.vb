@@ -107,11 +107,11 @@ Public Class ASA_VirtualStations
             Dim arrivalStation As WorldData.Station.StationStruct
             Dim vStation1, vStation2 As StationStruct()
             With FlightPlan.FlightPlanData
-                ' Without a departure airport nothing is added. The destination ICAO is not
-                ' checked.
+                ' Without a departure airport nothing is added. Without a known destination only
+                ' the departure stations are added.
                 If .Departure.AirportICAO Is Nothing Then Exit Sub
                 departureStation = WorldData.Station.StationLookup(.Departure.AirportICAO, False)
-                arrivalStation = WorldData.Station.StationLookup(.Destination.AirportICAO, False)
+                If .Destination.AirportICAO IsNot Nothing Then arrivalStation = WorldData.Station.StationLookup(.Destination.AirportICAO, False)
             End With
 
             ReDim vStation1(3)
@@ -125,7 +125,7 @@ Public Class ASA_VirtualStations
 
             For locationIndicator = 0 To 3
                 ' Fixed IDs: Hex(4050..4053) gives "FD2".."FD5", so the departure stations are
-                ' "2FD2".."2FD5". These stay above the 4000 cap used for gap IDs ("FA0" at most).
+                ' "2FD2".."2FD5". These stay above the 4000 cap used for gap IDs ("FA1" at most).
                 tempstringid = Hex(4050 + locationIndicator)
                 If tempstringid.Length = 1 Then tempstringid = "00" & tempstringid
                 If tempstringid.Length = 2 Then tempstringid = "0" & tempstringid
@@ -202,7 +202,7 @@ Public Class ASA_VirtualStations
             ' Add-or-update, so repeated calls rewrite the same eight IDs rather than adding more.
             Do While indloc2 <= 3
                 WorldData.Station.AddOrUpdateStation(vStation1(indloc2))
-                WorldData.Station.AddOrUpdateStation(vStation2(indloc2))
+                If arrivalStation.ICAOID IsNot Nothing Then WorldData.Station.AddOrUpdateStation(vStation2(indloc2))
                 indloc2 = indloc2 + 1
             Loop
         Catch ex As Exception
@@ -331,9 +331,9 @@ Public Class ASA_VirtualStations
                             ' The new station takes its elevation from the station held in
                             ' ClosestStations.Closest.
                             newLocation.ElevationM = IndexedStationData(stationIndex).StationData(ClosestStations.Closest.StationDataIndex).ElevationM
-                            ' Unlike addSmoothingStations, the ID uses the counter itself, not
-                            ' counter + 1. The cap of 4000 keeps it at "FA0" or below.
-                            tempstringid = Hex$(Runningtotalforcode)
+                            ' As in addSmoothingStations, the ID uses counter + 1. The cap of
+                            ' 4000 keeps it at "FA1" or below.
+                            tempstringid = Hex$(Runningtotalforcode + 1)
                             If tempstringid.Length = 1 Then tempstringid = "00" & tempstringid
                             If tempstringid.Length = 2 Then tempstringid = "0" & tempstringid
                             newLocation.ICAOID = "2" & tempstringid
