@@ -35,17 +35,19 @@ Public Class ASA_Voice
             Exit Sub
         End If
         ' Playback runs on its own thread, so the caller is not held up by PlaySync.
+        inprog = True
         Dim voicethread As New Threading.Thread(AddressOf ScriptPlayThread)
         voicethread.Start()
     End Sub
     Private Sub ScriptPlayThread()
-        If inprog = True Then Exit Sub
         If ScriptList Is Nothing Then
             PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Cannot play empty voice script!", "ASE_Log.txt", False, True)
+            inprog = False
             Exit Sub
         End If
         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Starting voice script playback...", "ASE_Log.txt", False, True)
         If ScriptList Is Nothing Then
+            inprog = False
             Exit Sub
         End If
         inprog = True
@@ -63,6 +65,7 @@ Public Class ASA_Voice
             myPlayer.PlaySync()
         Next
         PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Voice script playback complete", "ASE_Log.txt", False, True)
+        ForceAbort = False
         inprog = False
     End Sub
 
@@ -82,6 +85,7 @@ Public Class ASA_Voice
         Dim voicedir As String = GetVoiceFolder(voicenum)
         If voicedir Is Nothing Then
             PeldaTo.DraroFen_Logging.LogMessage(ASA_Data.ASAAppData, "Cannot create ATIS script as no voice folder found...", "ASE_Log.txt", False, True)
+            If inprog = False Then ClearScriptList()
             Exit Sub
         End If
 
