@@ -258,6 +258,8 @@ Public Class Download_Control
 
     Private Sub btn_Download_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Download.Click
 
+        If ManualDownloadThread IsNot Nothing AndAlso ManualDownloadThread.IsAlive Then Exit Sub
+        If dgDownload.Rows.Count = 0 Then Exit Sub
         dgDownload.EndEdit()
         'Verify dates here
         Dim mdatetime As String
@@ -272,7 +274,7 @@ Public Class Download_Control
         Dim dFromTime As Date = Now.ToUniversalTime
 
         ' Check the Date from is > 1 January 2007 and not greater than the current date
-        If dToTime > dFromTime Or dToTime < "January 1, 2007 00:01" Then
+        If dToTime > dFromTime Or dToTime < New Date(2007, 1, 1, 0, 1, 0) Then
             Dim msg As New HiFi_Util_Msg(ASA_Data.autoScaleSize)
             msg.StartPosition = FormStartPosition.CenterScreen
             msg.Message = "You must select a date/time between January 1, 2007 and now.  Please try again."
@@ -484,7 +486,7 @@ Public Class Download_Control
         Dim dFromTime As Date = Now.ToUniversalTime
 
         ' Check the Date from is > 1 January 2007 and not greater than the current date
-        If dToTime > dFromTime Or dToTime < "January 1, 2007 00:00" Then
+        If dToTime > dFromTime Or dToTime < New Date(2007, 1, 1) Then
             Dim msg As New HiFi_Util_Msg(ASA_Data.autoScaleSize)
             msg.StartPosition = FormStartPosition.CenterScreen
             msg.Message = "You must select a date/time between January 1, 2007 and now.  Please try again."
