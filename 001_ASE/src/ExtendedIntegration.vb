@@ -228,7 +228,7 @@ Public Class ExtendedIntegration
             startinfo = "-AUTO ""Wx-Influenced"""
         End If
         proc = New System.Diagnostics.Process
-        proc.StartInfo.UseShellExecute = False
+        proc.StartInfo.UseShellExecute = True
         proc.StartInfo.Verb = "runas"
         proc.StartInfo.FileName = mLaunchPath
         proc.StartInfo.Arguments = startinfo
@@ -309,6 +309,7 @@ Public Class ExtendedIntegration
             ' treats ASG as not installed.
             skv = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(mAGImageSubKey)
             mASGInstallPath = skv.GetValue(mASGInstallPathKey)
+            skv.Close()
         Catch ex As Exception
             mASGInstallPath = Nothing
         End Try
@@ -337,6 +338,7 @@ Public Class ExtendedIntegration
             Try
                 skvnew = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(mAGImageSubKey)
                 mASGInstallPath = skvnew.GetValue(mASGInstallPathKey)
+                skvnew.Close()
             Catch ex As Exception
                 mASGInstallPath = Nothing
             End Try
@@ -373,6 +375,7 @@ Public Class ExtendedIntegration
         Try
             skv = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(mAGImageSubKey)
             mASGInstallPath = skv.GetValue(mASGInstallPathKey)
+            skv.Close()
         Catch ex As Exception
             mASGInstallPath = Nothing
         End Try
@@ -440,6 +443,7 @@ Public Class ExtendedIntegration
     Private Sub btn_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ok.Click
         'Prepare the number of counts
         mThisSet = 0
+        Alternateflag = False
         If txt_NumberofSets.Text IsNot Nothing Then
             ' Non-numeric text falls back to 20, and the value is then clamped to 1..500. "0"
             ' becomes "1" and "900" becomes "500".
@@ -452,6 +456,7 @@ Public Class ExtendedIntegration
             If Val(txt_NumberofSets.Text) > 500 Then
                 txt_NumberofSets.Text = "500"
             End If
+            txt_NumberofSets.Text = CInt(Val(txt_NumberofSets.Text)).ToString
         End If
 
         'Check for the add-on presence in either FSX or FS9
@@ -504,32 +509,34 @@ Public Class ExtendedIntegration
                 'Check ASG.ini to be sure that KeepASGRunning is disabled
                 Dim mFileN As Integer = FreeFile()
                 Dim mLineins As String
-                FileOpen(mFileN, mASGIniPath, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
-                ' Scans until the first KeepASGRunning line. "False" ends the scan, "True" aborts
-                ' with a message, and if neither appears the run goes ahead. The match is on the
-                ' exact text, including spaces and quotes.
-                Do Until EOF(mFileN)
-                    mLineins = LineInput(mFileN)
-                    If mLineins IsNot Nothing Then
-                        If mLineins.Contains("KeepASGRunning = ""False""") Then
-                            Exit Do
+                If File.Exists(mASGIniPath) Then
+                    FileOpen(mFileN, mASGIniPath, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
+                    ' Scans until the first KeepASGRunning line. "False" ends the scan, "True" aborts
+                    ' with a message, and if neither appears the run goes ahead. The match is on the
+                    ' exact text, including spaces and quotes.
+                    Do Until EOF(mFileN)
+                        mLineins = LineInput(mFileN)
+                        If mLineins IsNot Nothing Then
+                            If mLineins.Contains("KeepASGRunning = ""False""") Then
+                                Exit Do
+                            End If
+                            If mLineins.Contains("KeepASGRunning = ""True""") Then
+                                Dim nf_Msg As PeldaTo.HiFi_Util_Msg = Nothing
+                                nf_Msg = New PeldaTo.HiFi_Util_Msg(ASA_Data.autoScaleSize)
+                                nf_Msg.StartPosition = FormStartPosition.CenterScreen
+                                nf_Msg.Message = "Your ""Keep ASG Running on Auto Submit"" option in ASG needs to be turned OFF in order for this feature to work.  Please change the ASG option and try again."
+                                nf_Msg.Title = "ASG Option Incorrect"
+                                nf_Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                                nf_Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
+                                nf_Msg.ShowDialog()
+                                nf_Msg.Close()
+                                FileClose(mFileN)
+                                Return
+                            End If
                         End If
-                        If mLineins.Contains("KeepASGRunning = ""True""") Then
-                            Dim nf_Msg As PeldaTo.HiFi_Util_Msg = Nothing
-                            nf_Msg = New PeldaTo.HiFi_Util_Msg(ASA_Data.autoScaleSize)
-                            nf_Msg.StartPosition = FormStartPosition.CenterScreen
-                            nf_Msg.Message = "Your ""Keep ASG Running on Auto Submit"" option in ASG needs to be turned OFF in order for this feature to work.  Please change the ASG option and try again."
-                            nf_Msg.Title = "ASG Option Incorrect"
-                            nf_Msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
-                            nf_Msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgError
-                            nf_Msg.ShowDialog()
-                            nf_Msg.Close()
-                            FileClose(mFileN)
-                            Return
-                        End If
-                    End If
-                Loop
-                FileClose(mFileN)
+                    Loop
+                    FileClose(mFileN)
+                End If
             End If
         End If
 
