@@ -199,7 +199,9 @@ Public Class Main_Control
             ReDim webBrowserHistory(0)
             webBrowserHistory(0) = WebBrowser1.Url.ToString
             cbo_URL.Items.Add(webBrowserHistory(0))
+            bloadingCurrURL = True
             cbo_URL.SelectedIndex = 0
+            bloadingCurrURL = False
         End If
         btn_BrowserFwd.Enabled = WebBrowser1.CanGoForward
         btn_BrowserBack.Enabled = WebBrowser1.CanGoBack
