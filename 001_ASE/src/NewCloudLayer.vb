@@ -428,6 +428,8 @@ Public Class NewCloudLayer
 
         End If
 
+        frmMsg.Dispose()
+
     End Sub
     Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
 
@@ -448,19 +450,28 @@ Public Class NewCloudLayer
     End Sub
     Private Sub txt_CloudAlt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_CloudAlt.TextChanged
 
-        ' An empty box leaves layerAlt holding its previous value.
+        ' An empty box clears layerAlt.
         If txt_CloudAlt.Text.Trim.Length > 0 Then
 
             ' Capped at 99999. For example, typing a sixth digit into 12345 gives 123456, which is
             ' replaced by 99999. That change raises TextChanged again, and the second pass stores
             ' "99999".
-            If CInt(txt_CloudAlt.Text.Trim) > 99999 Then
+            Dim altValue As Double
+            If Not Double.TryParse(txt_CloudAlt.Text.Trim, altValue) Then
+
+                txt_CloudAlt.Text = ""
+
+            ElseIf altValue > 99999 Then
 
                 txt_CloudAlt.Text = "99999"
 
             End If
 
             layerAlt = txt_CloudAlt.Text.Trim
+
+        Else
+
+            layerAlt = ""
 
         End If
 
@@ -480,13 +491,22 @@ Public Class NewCloudLayer
         If txt_CloudThickness.Text.Trim.Length > 0 Then
 
             ' Capped at 90000, in the same way as altitude.
-            If CInt(txt_CloudThickness.Text.Trim) > 90000 Then
+            Dim thickValue As Double
+            If Not Double.TryParse(txt_CloudThickness.Text.Trim, thickValue) Then
+
+                txt_CloudThickness.Text = ""
+
+            ElseIf thickValue > 90000 Then
 
                 txt_CloudThickness.Text = "90000"
 
             End If
 
             layerThickness = txt_CloudThickness.Text.Trim
+
+        Else
+
+            layerThickness = ""
 
         End If
 
