@@ -43,8 +43,10 @@ Public Class NewPirep
 
         'Add the string, floating point values in the pirep.  They can come across in 
         'signed format, e.g. W123.456.  Therefore we want to re-format them as plain numbers.
-        postString &= "&latitude=" & pirep.Latitude.ToString("000.000")
-        postString &= "&longitude=" & pirep.Longitude.ToString("000.000")
+        postString &= "&latitude=" & pirep.Latitude.ToString("000.000", _
+                System.Globalization.CultureInfo.InvariantCulture)
+        postString &= "&longitude=" & pirep.Longitude.ToString("000.000", _
+                System.Globalization.CultureInfo.InvariantCulture)
 
         ' Escaping happens after truncation, so the sent text can be longer than the limit; each
         ' space becomes "%20".
