@@ -251,29 +251,30 @@ Public Class NewWindLayer
 #Region "Button OK directions"
 
     Private Sub btn_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ok.Click
-        Dim msg As New HiFi_Util_Msg(mAutoScaleSize)
-        ' The caller's array is written before the check, so it holds the entered values even when
-        ' OK is refused. A later Cancel does not undo this.
-        popArray()
-        checkArray()
-        If isPopulated = True Then
-            Me.DialogResult = DialogResult.OK
-            Me.Close()
-        Else
-            msg.Message = "All items must contain valid data!Please ensure that " & _
-                        "all fields are populated and the values are correct " & _
-                        "or select cancel to continue without saving this layer"
-            msg.Title = "Missing Values"
-            msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
-            msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
-            msg.ShowDialog()
+        Using msg As New HiFi_Util_Msg(mAutoScaleSize)
+            ' The caller's array is written before the check, so it holds the entered values even when
+            ' OK is refused. A later Cancel does not undo this.
+            popArray()
+            checkArray()
+            If isPopulated = True Then
+                Me.DialogResult = DialogResult.OK
+                Me.Close()
+            Else
+                msg.Message = "All items must contain valid data!Please ensure that " & _
+                            "all fields are populated and the values are correct " & _
+                            "or select cancel to continue without saving this layer"
+                msg.Title = "Missing Values"
+                msg.ButtonStyle = HiFi_Util_Msg.eButtonStyle.OkOnly
+                msg.MessageIcon = HiFi_Util_Msg.eMessageIcon.msgInformation
+                msg.ShowDialog()
 
-            ' The dialog stays open whichever way the message closes, so the user can correct the
-            ' fields or cancel.
-            If msg.DialogResult = vbOK Then
-                Exit Sub
+                ' The dialog stays open whichever way the message closes, so the user can correct the
+                ' fields or cancel.
+                If msg.DialogResult = vbOK Then
+                    Exit Sub
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
@@ -358,11 +359,12 @@ Public Class NewWindLayer
             ' Setting Text here raises TextChanged again with "200", which is not above the cap,
             ' so it runs only once more. For example, typing "250" leaves "200" in the box and in
             ' layerSpeed.
-            If CInt(txt_WindSpd.Text.Trim) > 200 Then
+            Dim spd As Double
+            If Double.TryParse(txt_WindSpd.Text.Trim, spd) AndAlso spd > 200 Then
                 txt_WindSpd.Text = "200"
             End If
-            layerSpeed = txt_WindSpd.Text.Trim
         End If
+        layerSpeed = txt_WindSpd.Text.Trim
     End Sub
 #End Region
 
