@@ -90,6 +90,9 @@ Partial Public Class Options_Control
                 fsVersion = strOldFSVersion
                 currOptionsFile = strConfig
                 PopFSPaths()
+                bLoading = True
+                cbo_FSVersion.SelectedItem = strOldFSVersion
+                bLoading = False
 
                 Cursor = Cursors.Default
                 mMainUI.lbl_debug.Text = ""
@@ -703,6 +706,8 @@ Partial Public Class Options_Control
                 'No
                 CreateEditFile()
             End If
+            Msg.Close()
+            Msg.Dispose()
         Else
             'Create file from the programme
             CreateEditFile()
