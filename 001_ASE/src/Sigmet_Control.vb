@@ -39,7 +39,7 @@ Public Class Sigmet_Control
                 ' Every boundary is prefixed with " - ", so dropping three characters removes only
                 ' the leading separator. " - A (1.0/2.0) - B (3.0/4.0)" becomes "A (1.0/2.0) - B
                 ' (3.0/4.0)".
-                BoundariesString = BoundariesString.Substring(3)
+                If BoundariesString IsNot Nothing Then BoundariesString = BoundariesString.Substring(3)
 
                 DataGridView1.Rows.Add(tmets.MetName, tmets.MetText, BoundariesString, tDate_Issue, tDate_Until)
 
@@ -96,10 +96,9 @@ Public Class Sigmet_Control
                 tLat += structBounderies(t1).posnLat
                 tLon += structBounderies(t1).posnLong
             Next
+            returnLat = tLat / structBounderies.Length
+            returnLong = tLon / structBounderies.Length
         End If
-
-        returnLat = tLat / structBounderies.Length
-        returnLong = tLon / structBounderies.Length
 
 
     End Sub
