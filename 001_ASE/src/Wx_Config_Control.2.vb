@@ -446,10 +446,12 @@ Partial Public Class Wx_Config_Control
 
             currWeatherData.Clouds = Nothing
             currWeatherData.Clouds = Clouds
-            ' The layer below the deleted one is shown. When index 0 is removed, no layer is
-            ' reselected here.
+            ' The layer below the deleted one is shown. When index 0 is removed, the new first
+            ' layer is shown.
             If index > 0 Then
                 selectCloudLayers(index - 1)
+            Else
+                selectCloudLayers(0)
             End If
         Else
             ' Deleting the last remaining layer clears the controls and leaves Clouds as Nothing.
