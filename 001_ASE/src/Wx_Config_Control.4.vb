@@ -75,7 +75,7 @@ Partial Public Class Wx_Config_Control
         currWeatherData.PrecipRate = returnPrecipRate(CStr(cbo_PrecipStrength.Items.Item(cbo_PrecipStrength.SelectedIndex)))
         currWeatherData.PrecipType = returnPrecipType(CStr(cbo_PrecipType.Items.Item(cbo_PrecipType.SelectedIndex)))
         currWeatherData.ThunderStorms = False
-        currWeatherData.ZuluValidTime = TimeOfDay
+        currWeatherData.ZuluValidTime = Date.MinValue.Add(DateTime.UtcNow.TimeOfDay)
         currWeatherData.SourceStrings.METAR = METAR_String
         ' These flags are only ever set to True in this method, never cleared.
         If cbo_CloudAlt.Items.Count > 0 Then
@@ -131,8 +131,8 @@ Partial Public Class Wx_Config_Control
     End Sub
 
     Private Sub cb_visunits_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_visunits.SelectedIndexChanged
-        ' Val reads the leading number, and "0" rounds it to a whole value.
-        txt_VisRange.Text = Val(GetVisInSelectedUnits(METAR_Visibility)).ToString("0")
+        ' Val reads the leading number, keeping any fractional part.
+        txt_VisRange.Text = Val(GetVisInSelectedUnits(METAR_Visibility)).ToString()
         updateMetarString()
     End Sub
 
