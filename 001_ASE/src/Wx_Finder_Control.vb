@@ -134,17 +134,16 @@ Public Class Wx_Finder_Control
                             If (txt_limit_to_id_prefix.Text.Length = 0 Or Microsoft.VisualBasic.Left(searchString, txt_limit_to_id_prefix.Text.Length) = Microsoft.VisualBasic.Left(txt_limit_to_id_prefix.Text, txt_limit_to_id_prefix.Text.Length).ToUpper) And searchString <> "*" Then
                                 wx = Weather.IndexedPointData(q).PointData(m)
                                 cloudCoverBits = 0
+                                ' Precip type and rate are read whether or not the report has
+                                ' cloud layers.
+                                If wx.PrecipType > 0 Then
+                                    precipType = wx.PrecipType
+                                End If
+                                If wx.PrecipRate > 0 Then
+                                    precipRate = wx.PrecipRate
+                                End If
                                 If wx.Clouds IsNot Nothing Then
                                     For i = 1 To wx.Clouds.Length
-                                        ' Precip type and rate are only read inside this loop, so
-                                        ' a report with no cloud array counts as having no
-                                        ' precipitation.
-                                        If wx.PrecipType > 0 Then
-                                            precipType = wx.PrecipType
-                                        End If
-                                        If wx.PrecipRate > 0 Then
-                                            precipRate = wx.PrecipRate
-                                        End If
                                         ' Only cloud type 10 feeds the thunderstorm level:
                                         ' coverage 0-2 gives 1, 3-4 gives 2, 5 and up gives 3.
                                         ' With several such layers, the last one wins. A level of
@@ -209,7 +208,7 @@ Public Class Wx_Finder_Control
                                 If CloudCeilingIndex = 4 And Not (cloudCeiling > 1050 And cloudCeiling <= 3050) Then hit = True
                                 If CloudCeilingIndex = 5 And (cloudCeiling <= 3050 And cloudCeiling >= 0) Then hit = True
                                 If CloudCeilingIndex = 6 And (cloudCeiling <= 5050 And cloudCeiling >= 0) Then hit = True
-                                If CloudCeilingIndex = 7 And cloudCeiling >= 1000 Then hit = True
+                                If CloudCeilingIndex = 7 And (cloudCeiling >= 1000 Or cloudCeiling < 0) Then hit = True
                                 If ThunderstormsIndex = 1 And cloudCoverBits <> 0 Then hit = True
                                 If ThunderstormsIndex = 2 And cloudCoverBits <> 1 Then hit = True
                                 If ThunderstormsIndex = 3 And cloudCoverBits <> 2 Then hit = True

@@ -179,12 +179,12 @@ Public Class ASE_MapTests
         Assert.Equal({"KPAE"}, Found(f, "", 0, 0, 4))
         Assert.Equal({"KBFI"}, Found(f, "", 0, 0, 0, 1))
         ' The ceiling is the first layer over 4 oktas (KPAE's CB at 3000); no ceiling passes
-        ' "Greater Than 3000" and "Less Than 1000".
+        ' "Greater Than 3000", not "Less Than 1000".
         Assert.Equal({"KBFI"}, Found(f, "", 0, 0, 0, 0, 1))
         Assert.Equal({"KSEA"}, Found(f, "", 0, 0, 0, 0, 3))
         Assert.Equal({"KPAE"}, Found(f, "", 0, 0, 0, 0, 4))
         Assert.Equal({"CYVR", "KOLM"}, Found(f, "", 0, 0, 0, 0, 5))
-        Assert.Equal({"CYVR", "KBFI", "KSEA"}, Found(f, "", 0, 0, 0, 0, 7))
+        Assert.Equal({"KBFI", "KSEA"}, Found(f, "", 0, 0, 0, 0, 7))
         Assert.Equal({"KPAE"}, Found(f, "", 0, 0, 0, 0, 0, 5))
         Assert.Equal({"KBFI"}, Found(f, "kbf"))
         Assert.Equal({"CYVR"}, Found(f, "CYVRX"))
