@@ -163,6 +163,10 @@ Public Class SimConnect_Main
 
                 mManualReceive = manualReceive
 
+                If mManualReceive = False Then
+                    mTimer.Start()
+                End If
+
                 mMapAircraftEvents = mapAircraftEvents
 
             Else
@@ -358,7 +362,7 @@ Public Class SimConnect_Main
     'all simconnect events are run within a try/catch loop
 
     Private Sub fsx_simconnect_OnRecvOpen(ByVal sender As SimConnect, ByVal data As SIMCONNECT_RECV_OPEN)
-        ' Polling starts here only in timer mode. In manual mode the caller must keep calling
+        ' In timer mode polling already runs from connect. In manual mode the caller must keep calling
         ' MaualReceive.
         RaiseEvent sendSimconnectMessage("Sim Msg: Connected to FS")
         If mManualReceive = False Then
