@@ -8,7 +8,8 @@
 Public Class FSUIPC_BaseData
 
     ''' <summary>
-    ''' Raised once per requestData call with mStruct1, even when some steps failed.
+    ''' Raised with mStruct1 by each requestData call whose batch Process succeeds, even when other
+    ''' steps failed.
     ''' </summary>
     Public Event sendData(ByVal value As FSUIPC_Structs.Struct1)
     ''' <summary>
@@ -105,6 +106,12 @@ Public Class FSUIPC_BaseData
         ' RequestGet* above this line, or a RequestRead* below it, leaves it decoding a token this
         ' Process did not fetch.
         mFSUIPCFunctions.FSUIPC_Process(mResult)
+        If mResult <> 0 Then
+            If FSUIPC_Err_Handler.HandleError(mResult, "FSUIPC_BaseData:  requestData Process") = False Then
+                RaiseEvent connectionClosed()
+            End If
+            Return mResult
+        End If
 
         RequestGetTitleData()
         RequestGetLatitude()
@@ -129,8 +136,8 @@ Public Class FSUIPC_BaseData
         ' Must follow RequestGetFSHour and RequestGetFSMinute.
         PopulateTimes()
 
-        ' Raised on every poll, even after failed steps. A field whose Get failed keeps the value
-        ' from an earlier poll.
+        ' Raised on every poll whose Process succeeded, even after failed steps. A field whose Get
+        ' failed keeps the value from an earlier poll.
         RaiseEvent sendData(mStruct1)
 
         ' The Get steps overwrite the Process result, so this returns the code of the last step
