@@ -21,7 +21,12 @@ Public Class FSUIPC_Comms
         RequestReadCommsSwitch()
         ' This single call serves all three queued reads, so it must come after every Read and
         ' before any Get.
-        FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mResult)
+        mResult = 0
+        If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mResult)
+        If mResult <> 0 Then
+            If FSUIPC_Err_Handler.HandleError(mResult, "FSUIPC_Comms:  requestData Process") = False Then RaiseEvent connectionClosed()
+            Return mResult
+        End If
         RequestGetCom1Freq()
         RequestGetCom2Freq()
         RequestGetCommsSwitch()
@@ -233,11 +238,11 @@ Public Class FSUIPC_Comms
         Try
             If Not mFSUIPCFunctions Is Nothing Then
                 lResult = mFSUIPCFunctions.FSUIPC_Get(tokenArray(2), lValue)
-                ' The byte is matched as a whole value. 128 selects com 1 transmit and 64 selects
-                ' com 2 transmit; adding 32 (160, 96) also sets receive all. Every assignment is
+                ' The top three bits of the byte are matched as one value. 128 selects com 1 transmit
+                ' and 64 selects com 2 transmit; adding 32 (160, 96) also sets receive all. Every assignment is
                 ' guarded by lResult, so a failed Get leaves the previous flags unchanged even
                 ' though lValue is then 0 and falls to Case Else.
-                Select Case lValue
+                Select Case lValue And &HE0
                     Case 64
                         If lResult Then mStruct9.com1transmit = False
                         If lResult Then mStruct9.com2transmit = True
