@@ -105,9 +105,13 @@ Public Class FSUIPC_Controls
                 If lResult Then
                     flapIncrements = lValue
                     ' The division is done in Double: 16383 / 4095 + 1 = 5.0007, which CInt rounds
-                    ' to 5 settings. A step of 0 gives Infinity, CInt throws OverflowException,
-                    ' and the catch reports connectionClosed.
-                    mStruct6.numFlapSettings = CInt(16383 / flapIncrements + 1)
+                    ' to 5 settings. A step of 0 means the aircraft has no flaps, which counts as
+                    ' the single retracted setting.
+                    If flapIncrements = 0 Then
+                        mStruct6.numFlapSettings = 1
+                    Else
+                        mStruct6.numFlapSettings = CInt(16383 / flapIncrements + 1)
+                    End If
                 End If
                 mResult = dwResult
             End If
