@@ -47,7 +47,12 @@ Public Class FSUIPC_Environment
         ' Every Read call above only queues its offset under a token; nothing arrives until this
         ' Process call, so the Get calls below must stay after it, or they return values not yet
         ' fetched.
-        FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mResult)  'Send requested Offsets
+        mResult = 0
+        If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mResult)  'Send requested Offsets
+        If mResult <> 0 Then
+            If FSUIPC_Err_Handler.HandleError(mResult, "FSUIPC_Environment:  requestData Process") = False Then RaiseEvent connectionClosed()
+            Return (mResult)
+        End If
 
 
         ' The Get calls must all finish before the adjustments below, because those use mHeading,
@@ -82,7 +87,7 @@ Public Class FSUIPC_Environment
 
         ' Only one 360 is added or subtracted, so this wraps a single turn, from just under -360
         ' to just under 720.
-        If FSUIPC_Data.mStruct5.windDirection > 359 Then
+        If FSUIPC_Data.mStruct5.windDirection >= 360 Then
             FSUIPC_Data.mStruct5.windDirection = FSUIPC_Data.mStruct5.windDirection - 360
         ElseIf FSUIPC_Data.mStruct5.windDirection < 0 Then
             FSUIPC_Data.mStruct5.windDirection = FSUIPC_Data.mStruct5.windDirection + 360
@@ -92,7 +97,7 @@ Public Class FSUIPC_Environment
         FSUIPC_Data.mStruct5.heading = mHeading - FSUIPC_Data.mStruct5.magVar
 
         ' Example: mHeading 350 and magVar -20 give 370, wrapped to 10.
-        If FSUIPC_Data.mStruct5.heading > 359 Then
+        If FSUIPC_Data.mStruct5.heading >= 360 Then
             FSUIPC_Data.mStruct5.heading = FSUIPC_Data.mStruct5.heading - 360
         ElseIf FSUIPC_Data.mStruct5.heading < 0 Then
             FSUIPC_Data.mStruct5.heading = FSUIPC_Data.mStruct5.heading + 360
@@ -100,7 +105,7 @@ Public Class FSUIPC_Environment
 
         ' trueheading is the raw heading from the simulator, with no magnetic variation applied.
         FSUIPC_Data.mStruct5.trueheading = mHeading
-        If FSUIPC_Data.mStruct5.trueheading > 359 Then
+        If FSUIPC_Data.mStruct5.trueheading >= 360 Then
             FSUIPC_Data.mStruct5.trueheading = FSUIPC_Data.mStruct5.trueheading - 360
         ElseIf FSUIPC_Data.mStruct5.trueheading < 0 Then
             FSUIPC_Data.mStruct5.trueheading = FSUIPC_Data.mStruct5.trueheading + 360
@@ -335,7 +340,7 @@ Public Class FSUIPC_Environment
     Private Sub RequestReadHeading()
 
         Dim offset As Integer = &H580
-        Dim nbytes As Integer = 8
+        Dim nbytes As Integer = 4
         Dim heading As Integer
         Dim mBool As Boolean = False
         Dim mError As String = Nothing
@@ -360,7 +365,7 @@ Public Class FSUIPC_Environment
         Dim dwResult As Integer
         Dim mError As String = Nothing
         Dim mBool As Boolean = False
-        Dim mVal As Long
+        Dim mVal As Integer
 
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
@@ -369,7 +374,7 @@ Public Class FSUIPC_Environment
                     ' Stored in mHeading, not in the struct, because requestData applies magnetic
                     ' variation before publishing it. Example: mVal 1073741824 (2^30) gives 90
                     ' degrees.
-                    mHeading = mVal * 360D / 4294967296D
+                    mHeading = (CLng(mVal) And &HFFFFFFFFL) * 360D / 4294967296D
                 End If
                 mResult = dwResult
             End If
@@ -537,7 +542,7 @@ Public Class FSUIPC_Environment
     Private Sub RequestReadWindDirection()
 
         Dim offset As Integer = &HE92
-        Dim nbytes As Integer = 8
+        Dim nbytes As Integer = 2
         Dim dir As Integer
         Dim mBool As Boolean = False
         Dim mError As String = Nothing
@@ -562,7 +567,7 @@ Public Class FSUIPC_Environment
         Dim dwResult As Integer
         Dim mError As String = Nothing
         Dim mBool As Boolean = False
-        Dim mVal As Long
+        Dim mVal As Short
 
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
@@ -570,7 +575,7 @@ Public Class FSUIPC_Environment
                 If mBool = True Then
                     ' Kept in mWindDir so requestData can decide whether to subtract magnetic
                     ' variation. Example: mVal 16384 gives 16384 * 360 / 65536 = 90 degrees.
-                    mWindDir = mVal * 360D / 65536D
+                    mWindDir = (CInt(mVal) And &HFFFF) * 360D / 65536D
                 End If
                 mResult = dwResult
             End If
