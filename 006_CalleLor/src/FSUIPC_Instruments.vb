@@ -42,6 +42,11 @@ Public Class FSUIPC_Instruments
 
         'now do the next stage in the chain
         FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(mResult)
+        If mResult <> 0 Then
+            If Not FSUIPC_Err_Handler.HandleError(mResult, "FSUIPC_Instruments: " & _
+               " requestData Process") Then RaiseEvent connectionClosed()
+            Return mResult
+        End If
 
         'Convert mStruct3 values to readable format
         'NB The display formats and conversions are defined within the Struct3
@@ -100,6 +105,7 @@ Public Class FSUIPC_Instruments
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(0), nValue)
+                If Not fSuccess Then dwResult = -1
                 ' The raw value is 65536 times metres per second, and multiplying by 3600 / 1852
                 ' gives knots. Example: 6553600 is 100 m/s, which gives 100 * 3600 / 1852, about
                 ' 194.4. The D suffix makes the product Decimal; in Integer arithmetic nValue *
@@ -146,6 +152,7 @@ Public Class FSUIPC_Instruments
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(1), nValue)
+                If Not fSuccess Then dwResult = -1
                 ' The raw value is 128 times the airspeed, so 12800 gives 100.
                 If fSuccess Then FSUIPC_Data.mStruct3.airspeedTrue = CSng(nValue / 128)
                 mResult = dwResult
@@ -189,6 +196,7 @@ Public Class FSUIPC_Instruments
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(2), nValue)
+                If Not fSuccess Then dwResult = -1
                 ' Uses the same 1/128 scaling as true airspeed.
                 If fSuccess Then FSUIPC_Data.mStruct3.airspeedIndicated = CSng(nValue / 128)
                 mResult = dwResult
@@ -234,6 +242,7 @@ Public Class FSUIPC_Instruments
                 ' The stored result is in feet per second, not per minute. Example: 1280 is 5 m/s,
                 ' which gives about 16.4.
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(3), nValue)
+                If Not fSuccess Then dwResult = -1
                 'vertical speed is given as 256 * metres per second
                 If fSuccess Then FSUIPC_Data.mStruct3.verticalSpeed = CSng(nValue / 256 * 3.2808399)
                 mResult = dwResult
@@ -279,6 +288,7 @@ Public Class FSUIPC_Instruments
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(4), nValue)
+                If Not fSuccess Then dwResult = -1
                 ' Any positive value sets the parking brake; 0 or a negative Short clears it.
                 If fSuccess Then FSUIPC_Data.mStruct3.ParkingBrake = IIf(nValue > 0, True, False)
                 mResult = dwResult
@@ -322,9 +332,10 @@ Public Class FSUIPC_Instruments
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(5), nValue)
-                ' Only exactly 1 counts as a warning. Any other value, including other nonzero
-                ' ones, gives False.
-                If fSuccess Then FSUIPC_Data.mStruct3.stallWarning = IIf(nValue = 1, True, False)
+                If Not fSuccess Then dwResult = -1
+                ' Only a low byte of exactly 1 counts as a warning. Any other value, including
+                ' other nonzero ones, gives False.
+                If fSuccess Then FSUIPC_Data.mStruct3.stallWarning = IIf((nValue And &HFF) = 1, True, False)
                 mResult = dwResult
             End If
         Catch ex As Exception
@@ -366,6 +377,7 @@ Public Class FSUIPC_Instruments
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(6), nValue)
+                If Not fSuccess Then dwResult = -1
                 ' Only exactly 1 sets the flag, as for the stall warning.
                 If fSuccess Then FSUIPC_Data.mStruct3.overspeedWarning = IIf(nValue = 1, True, False)
                 mResult = dwResult
@@ -409,6 +421,7 @@ Public Class FSUIPC_Instruments
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(7), nValue)
+                If Not fSuccess Then dwResult = -1
                 ' Only exactly 1 means on ground; any other value gives False.
                 If fSuccess Then FSUIPC_Data.mStruct3.simOnGround = IIf(nValue = 1, True, False)
                 mResult = dwResult
@@ -454,6 +467,7 @@ Public Class FSUIPC_Instruments
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 ' Multiplying by 3.2808399 gives feet. Example: 1000 gives about 3280.84.
                 fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(8), nValue)
+                If Not fSuccess Then dwResult = -1
                 'convert from metres to feet
                 If fSuccess Then FSUIPC_Data.mStruct3.indicatedAltitude = nValue * 3.2808399
                 mResult = dwResult
