@@ -43,6 +43,8 @@ Public Class FSUIPC_Lights
                 If fSuccess Then fSuccess = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(token, nValue)
                 If fSuccess Then FSUIPC_Data.mStruct2.lightsStates = nValue
                 mResult = dwResult
+            Else
+                mResult = -1
             End If
         Catch
             mResult = -1
