@@ -65,7 +65,7 @@ Public Class FSUIPC_OtherAircraft
             WorkArray.Clear()
 
             If aiSlotsUsed > 0 Then
-                For i = 0 To aiSlotsUsed
+                For i = 0 To aiSlotsUsed - 1
                     ' Slot records start at &HF080 and are aiSlotSize bytes apart. For
                     ' example, slot 2 with aiSlotSize 40 starts at &HF080 + 80 = &HF0D0. The
                     ' per-field reads add their own offsets: ID +0, latitude +4, longitude +8,
@@ -841,8 +841,8 @@ Public Class FSUIPC_OtherAircraft
                   15, bATCID)
 
                 If success Then
-                    ' On success WorkATCID is replaced by this 15-byte buffer.
-                    WorkATCID = bATCID
+                    ' On success the 15 bytes are copied into WorkATCID.
+                    Array.Copy(bATCID, WorkATCID, 15)
                 End If
                 mResult = dwResult
             End If
