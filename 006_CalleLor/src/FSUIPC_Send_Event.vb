@@ -1,7 +1,7 @@
 Imports CalleLor.FSUIPC_Structs
 ''' <summary>
-''' Maps numeric event ids to simulator writes. Each action is one FSUIPC_Write followed by one
-''' FSUIPC_Process on the shared FSUIPC_Data.mFSUIPCFunctions connection.
+''' Maps numeric event ids to simulator writes. Each action is one FSUIPC_Write followed, when the
+''' write is accepted, by one FSUIPC_Process on the shared FSUIPC_Data.mFSUIPCFunctions connection.
 ''' </summary>
 Public Class FSUIPC_Send_Event
     ''' <summary>
@@ -74,7 +74,8 @@ Public Class FSUIPC_Send_Event
         ' FSUIPC_Write only queues the request and FSUIPC_Process carries it out, so the two calls
         ' must stay in this order.
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     ''' <summary>
@@ -96,7 +97,8 @@ Public Class FSUIPC_Send_Event
         End If
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     ''' <summary>
@@ -118,7 +120,8 @@ Public Class FSUIPC_Send_Event
         End If
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     ''' <summary>
@@ -140,7 +143,8 @@ Public Class FSUIPC_Send_Event
         End If
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
 
@@ -158,7 +162,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H10355
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleEngine1()
@@ -173,7 +178,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H10309
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleEngine2()
@@ -186,7 +192,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H1030A
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleEngine3()
@@ -199,7 +206,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H1030B
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleEngine4()
@@ -212,7 +220,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H1030C
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleElectrical()
@@ -225,7 +234,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H10302
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleHydraulic()
@@ -238,7 +248,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H10305
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleBrake()
@@ -251,7 +262,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H10306
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleStaticPort()
@@ -264,7 +276,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H10304
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub TogglePitot()
@@ -277,7 +290,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H10303
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
     Private Sub ToggleVacuum()
@@ -290,7 +304,8 @@ Public Class FSUIPC_Send_Event
         Dim ToGHz As Integer = &H10301
 
         Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(size, ToGHz, num4, dwResult)
-        Result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        Result = Result AndAlso FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Process(dwResult)
+        If Not Result Then FSUIPC_Err_Handler.HandleError(dwResult, "FSUIPC_Send_Event:  SendEvent")
 
     End Sub
 
