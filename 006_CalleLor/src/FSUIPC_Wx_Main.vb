@@ -307,7 +307,7 @@ Public Class FSUIPC_Wx_Main
             result = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Write(FSUIPC_Offset, dwResult, DATA_array, Actual, numbytes)
         Catch exc As System.Exception
             Err_str = exc.Message
-            If numbytes <> 0 Then numbytes = -1
+            If numbytes = 0 Then numbytes = -1
         End Try
 
 
