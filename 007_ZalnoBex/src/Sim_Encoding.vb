@@ -225,7 +225,7 @@ Public Class Sim_Encoding
             ' m. Example: a 10000 ft ceiling gives 3048 + 2000 = 5048.
             Shade = 2000
 
-            If inwx.VisibilityCeilingFT > 2000 Then
+            If FeetToMeters(inwx.VisibilityCeilingFT) > 2000 Then
                 Shade = FeetToMeters(inwx.VisibilityCeilingFT)
             End If
 
@@ -722,7 +722,7 @@ Public Class Sim_Encoding
                 If WxStruct.Layers(i).IsVariable And i = 0 Then
                     ' Variance uses the same 16-bit circle scale. Example: a 60 degree spread
                     ' gives 10923.
-                    Rtn.Wx_Data.Wind(i).Variance = CUShort(((Math.Abs(WxStruct.Layers(i).VariableTHigh - WxStruct.Layers(i).VariableTLow) / 360) * 65536))
+                    Rtn.Wx_Data.Wind(i).Variance = CUShort(((((WxStruct.Layers(i).VariableTHigh - WxStruct.Layers(i).VariableTLow + 360) Mod 360) / 360) * 65536))
                 End If
 
                 ' A gust above the sustained speed is stored as the excess, e.g. 15G25 stores 10.
