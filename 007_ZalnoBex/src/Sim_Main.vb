@@ -75,8 +75,8 @@ Public Class Sim_Main
                 ' Logs before and after the attempt, so the connection log shows whether the
                 ' wrapper was created and whether connect changed mConnected.
                 DraroFen_Logging.LogMessage(mLoggingPath, "FSX Connect Pre Attempt: Instantiated = " + instantiated.ToString + " / mConnected = " + mConnected.ToString, "ASA_SimConnectionLog.txt", False, True)
-                ' The instantiated flag makes wrapper creation happen once; later calls reuse the
-                ' same wrapper and only call connect again.
+                ' The instantiated flag makes wrapper creation happen once until FSClose; later calls
+                ' reuse the same wrapper and only call connect again.
                 If Not instantiated Then
                     FSInstantiate(SP1Force)
                 End If
@@ -146,6 +146,7 @@ Public Class Sim_Main
                     mSimConnect2.closeConnection()
                     mSimConnect2 = Nothing
                 End If
+                instantiated = False
             Case "FS9"
                 If Not mFSUIPC Is Nothing Then
                     mFSUIPC.FSUIPC_Close()
