@@ -236,14 +236,15 @@ Public Class DraroFen_FSPaths
     Private Shared Function GetRegSetting(ByVal logPath As String, ByVal stringVal As String, ByVal keyVal As String, ByVal keyType As RegistryKey) As String
         Try
             ' Opened read-only; a missing key gives Nothing rather than an exception.
-            Dim key As RegistryKey = keyType.OpenSubKey(keyVal, False)
-            If key IsNot Nothing Then
-                ' key is null if the path didn't exist
-                Dim regVal As String = key.GetValue(stringVal)
-                Return regVal
-            Else
-                Return Nothing
-            End If
+            Using key As RegistryKey = keyType.OpenSubKey(keyVal, False)
+                If key IsNot Nothing Then
+                    ' key is null if the path didn't exist
+                    Dim regVal As String = key.GetValue(stringVal)
+                    Return regVal
+                Else
+                    Return Nothing
+                End If
+            End Using
         Catch ex As Exception
             DraroFen_Logging.LogMessage(logPath, ex.Message, "error_log.txt")
             Return Nothing
