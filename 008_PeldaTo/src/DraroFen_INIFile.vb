@@ -34,8 +34,8 @@ Public Class DraroFen_INIFile
     ''' <remarks></remarks>
     Public Shared Sub AppendIni(ByVal filename As String, ByVal value() As String)
         ' Existing lines are kept in order and the new lines written after them. No check is made
-        ' for keys already present, so repeats are written twice. Any exception is caught and
-        ' discarded, so callers get no failure signal.
+        ' for keys already present, so repeats are written twice. Any exception is passed on to
+        ' the caller.
         Try
             If File.Exists(filename) Then
                 'Move what is there to the array
@@ -83,7 +83,7 @@ Public Class DraroFen_INIFile
                 WriteIni(filename, value)
             End If
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -125,13 +125,14 @@ Public Class DraroFen_INIFile
                             'Found our section
                             'Look for our key
                             While value IsNot Nothing
-                                ' The search does not stop at the next section header, so a
-                                ' same-named key in a later section can be returned when this
-                                ' section lacks it.
+                                ' The search stops at the next section header.
                                 value = str2.ReadLine()
 
                                 If (value IsNot Nothing) Then
                                     iniReturnType = GetIniValueType(value.Trim())
+                                    If iniReturnType = "section" Then
+                                        Exit While
+                                    End If
                                     If iniReturnType = "key" Then
                                         keyName = GetKeyName(value.Trim())
                                         ' Key names are compared trimmed and case-insensitive; the
@@ -189,9 +190,10 @@ Public Class DraroFen_INIFile
             ' and any other value unified. Only the first full match counts, and no match gives
             ' False.
             While b.BaseStream.Position < (b.BaseStream.Length)
+                Dim startPos As Long = b.BaseStream.Position
                 bt = b.ReadByte()
 
-                ' Bytes read during a failed partial match are not examined again as a new start.
+                ' After a failed partial match the search resumes at the byte after its start.
                 If bt = 5 Then  'Look for our array index
                     bt = b.ReadByte()
                     If bt = 1 Then 'Verify look for our array index
@@ -223,6 +225,7 @@ Public Class DraroFen_INIFile
                         End If
                     End If
                 End If 'Version indicator
+                b.BaseStream.Position = startPos + 1
             End While
         Catch ex As Exception
             ' Reaching end of file inside a partial match lands here and gives False.
@@ -335,10 +338,10 @@ Done:
         x = InStr(value, "=", CompareMethod.Text)
         If x > 0 Then
             equalPos = x
-            ' Example: "Path= C:\FS ;note" gives "C:\FS ". Trimming happens before comments are
-            ' cut, so the space before ";" remains.
+            ' Example: "Path= C:\FS ;note" gives "C:\FS". The value is trimmed again after
+            ' comments are cut.
             Dim val As String = Mid$(value, equalPos + 1).Trim()
-            Return TrimComments(val)
+            Return TrimComments(val).Trim()
         End If
         Return "Not Key"
     End Function

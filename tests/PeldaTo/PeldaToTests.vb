@@ -32,6 +32,7 @@ Public Class PeldaToTests
         Assert.Equal("Two", DraroFen_INIFile.ReadIni(f, "Other", "Name"))
         Assert.Equal("Three", DraroFen_INIFile.ReadIni(f, "Third", "Key").Trim())
         Assert.Null(DraroFen_INIFile.ReadIni(f, "Third", "Missing"))
+        Assert.Null(DraroFen_INIFile.ReadIni(f, "General", "Key"))
         Assert.Null(DraroFen_INIFile.ReadIni(f & ".none", "General", "Name"))
         Assert.Equal("Other", DraroFen_INIFile.SearchIniForSectionName(f, "Other"))
         Assert.Null(DraroFen_INIFile.SearchIniForSectionName(f, "other"))
