@@ -32,13 +32,13 @@ Public Class DraroFen_Util_FSVersion
 
     ''' <summary>
     ''' Items are appended, so a second call adds to the list already there. Nothing falls back to
-    ''' the two built-in entries, and an empty array makes the SelectedIndex assignment throw.
+    ''' the two built-in entries, as does an empty array.
     ''' </summary>
     Public Sub PopFSVersionCombo(ByVal fsVersionArray() As String)
 
         Dim Ndx As Integer
 
-        If Not fsVersionArray Is Nothing Then
+        If Not fsVersionArray Is Nothing AndAlso fsVersionArray.Length > 0 Then
 
             For Ndx = 0 To fsVersionArray.Length - 1
                 cboFSVersion.Items.Add(fsVersionArray(Ndx))
