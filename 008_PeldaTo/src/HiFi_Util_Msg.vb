@@ -312,6 +312,14 @@ Public Class HiFi_Util_Msg
         setUpButtons()
     End Sub
 
+    Private Sub Msg_Disposed(sender As Object, e As System.EventArgs) Handles MyBase.Disposed
+        Dim oldImage As Image = pic_Icon.Image
+        pic_Icon.Image = Nothing
+        If oldImage IsNot Nothing Then
+            oldImage.Dispose()
+        End If
+    End Sub
+
     Private Sub btn_OK_Click(sender As Object, e As System.EventArgs) Handles btn_OK.Click
         sResult = eResult.OK
         If bIsTextbox = True Then
