@@ -66,7 +66,7 @@ Public Class FilesClass
 
         'Read my registry value, if it exists...
         If subkey IsNot Nothing Then
-            Dim key_name_key As RegistryKey
+            Dim key_name_key As RegistryKey = Nothing
             valstring = Nothing
             Try
                 ' OpenSubKey returns Nothing for a missing key, and the GetValue call then throws.
@@ -75,6 +75,8 @@ Public Class FilesClass
                 key_name_key = Registry.CurrentUser.OpenSubKey(subkey)
                 valstring = key_name_key.GetValue(keyname)
             Catch ex As Exception
+            Finally
+                If key_name_key IsNot Nothing Then key_name_key.Close()
             End Try
 
             If valstring IsNot Nothing AndAlso valstring <> "" Then
@@ -107,37 +109,39 @@ Public Class FilesClass
         m.Close()
         m.Dispose()
 
-        Dim sibFolderBrowse As New FolderBrowserDialog
-        ' The user can only pick an existing folder, because the simulator files must already be
-        ' there.
-        sibFolderBrowse.ShowNewFolderButton = False
-        sibFolderBrowse.Description = "Browse for your " & desc & "."
+        Using sibFolderBrowse As New FolderBrowserDialog
+            ' The user can only pick an existing folder, because the simulator files must already be
+            ' there.
+            sibFolderBrowse.ShowNewFolderButton = False
+            sibFolderBrowse.Description = "Browse for your " & desc & "."
 
-        If sibFolderBrowse.ShowDialog() = DialogResult.OK Then
-            'Update the registry if we can...
-            If sibFolderBrowse.SelectedPath IsNot Nothing Then
-                'Make sure it's found...
-                valstring = sibFolderBrowse.SelectedPath
-                If valstring.EndsWith("\") = False Then
-                    valstring += "\"
-                End If
+            If sibFolderBrowse.ShowDialog() = DialogResult.OK Then
+                'Update the registry if we can...
+                If sibFolderBrowse.SelectedPath IsNot Nothing Then
+                    'Make sure it's found...
+                    valstring = sibFolderBrowse.SelectedPath
+                    If valstring.EndsWith("\") = False Then
+                        valstring += "\"
+                    End If
 
-                ' OpenSubKey returns Nothing if the key does not exist, and this call does not
-                ' create it. The value is then not saved, but the chosen path is still returned.
-                Dim RegKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\DraroFen\ASA", True)
-                If RegKey IsNot Nothing Then
-                    RegKey.SetValue(keyname, valstring, RegistryValueKind.String)
+                    ' OpenSubKey returns Nothing if the key does not exist, and this call does not
+                    ' create it. The value is then not saved, but the chosen path is still returned.
+                    Dim RegKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\DraroFen\ASA", True)
+                    If RegKey IsNot Nothing Then
+                        RegKey.SetValue(keyname, valstring, RegistryValueKind.String)
+                        RegKey.Close()
+                    End If
+                    Return valstring
+                Else
+                    'bad value in the dialog box
+                    Return Nothing
                 End If
-                Return valstring
             Else
-                'bad value in the dialog box
+                'Cancelled by the User
+                'Just Return nothing
                 Return Nothing
             End If
-        Else
-            'Cancelled by the User
-            'Just Return nothing
-            Return Nothing
-        End If
+        End Using
 
 
     End Function
@@ -153,6 +157,7 @@ Public Class FilesClass
                     ' GetValue returns "NONE" when SetupPath is absent, so "NONE" and Nothing both
                     ' mean not found.
                     If reg IsNot Nothing Then SimRoot = reg.GetValue("SetupPath", "NONE")
+                    If reg IsNot Nothing Then reg.Close()
                 Catch ex As Exception
                     SimRoot = "NONE"
                 End Try
@@ -167,6 +172,7 @@ Public Class FilesClass
                         ' This is the 32-bit registry view. reg is not checked for Nothing, so a
                         ' missing key throws and the catch turns it into "NONE".
                         SimRoot = reg.GetValue("SetupPath", "NONE")
+                        reg.Close()
                     Catch ex As Exception
                         SimRoot = "NONE"
                     End Try
@@ -272,6 +278,7 @@ Public Class FilesClass
                     reg = Registry.LocalMachine.OpenSubKey("Software\Microsoft\microsoft games\flight simulator\9.0", False)
                     ' FS9 stores its root under "EXE Path", not "SetupPath".
                     If reg IsNot Nothing Then SimRoot = reg.GetValue("EXE Path", "NONE")
+                    If reg IsNot Nothing Then reg.Close()
                 Catch ex As Exception
                     SimRoot = "NONE"
                 End Try
@@ -284,6 +291,7 @@ Public Class FilesClass
                         ' reg is not checked for Nothing here either; a missing key throws and
                         ' becomes "NONE".
                         SimRoot = reg.GetValue("EXE Path", "NONE")
+                        reg.Close()
                     Catch ex As Exception
                         SimRoot = "NONE"
                     End Try
