@@ -69,6 +69,7 @@ Public Class Main_UI
             localkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(subKey, True)
             If localkey IsNot Nothing Then
                 localkey.SetValue(sKeyName, UsrPlanPath, Microsoft.Win32.RegistryValueKind.String)
+                localkey.Close()
             End If
 
         End If
