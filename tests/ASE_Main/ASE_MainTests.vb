@@ -7,7 +7,7 @@ Imports ASE
 Imports WorldData
 
 ''' <summary>
-''' The SIGMET/PIREP screen and pilot-report posting, the Main screen and the main window (issue 18).
+''' The SIGMET/PIREP screen and pilot-report posting, the Main screen and the main window.
 ''' </summary>
 Public Class ASE_MainTests
     Private Shared mStarted As Boolean

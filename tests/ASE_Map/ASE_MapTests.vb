@@ -6,7 +6,7 @@ Imports ASE
 Imports WorldData
 
 ''' <summary>
-''' The map screen and the weather finder screen (issue 14), on weather stored in WorldData.
+''' The map screen and the weather finder screen, on weather stored in WorldData.
 ''' </summary>
 <Collection("ASE")>
 Public Class ASE_MapTests

@@ -6,7 +6,7 @@ Imports ASE
 Imports WorldData
 
 ''' <summary>
-''' Weather data (issue 11): download from the weather server stand-in, decoding, synthesis as the
+''' Weather data: download from the weather server stand-in, decoding, synthesis as the
 ''' options say, .wx files, the automatic download thread and the history download screen.
 ''' </summary>
 <Collection("ASE")>
