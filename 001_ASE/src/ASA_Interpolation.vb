@@ -735,7 +735,7 @@ Public Class ASA_Interpolation
                     ' Any type-10 layer marks thunderstorms. CreateMetarString then reads the
                     ' first layer's coverage for intensity.
                     For tl = 0 To UBound(FinalData.Clouds)
-                        If FinalData.Clouds(tl).TypeCloud = 10 Then
+                        If FinalData.Clouds(tl).TypeCloud = Weather.CloudType.CloudFeature.Cumulonimbus Then
                             FinalData.ThunderStorms = True
                             Exit For
                         End If
@@ -1448,7 +1448,7 @@ Public Class ASA_Interpolation
                     Case 5 To 7 : Cloud &= " BKN" & (inwx.Clouds(cl).BaseAltitudeFT / 100).ToString("000")
                     Case 8 : Cloud &= " OVC" & (inwx.Clouds(cl).BaseAltitudeFT / 100).ToString("000")
                 End Select
-                If inwx.Clouds(cl).TypeCloud = 10 Then Cloud &= "CB"
+                If inwx.Clouds(cl).TypeCloud = WorldData.Weather.CloudType.CloudFeature.Cumulonimbus Then Cloud &= "CB"
             Next
             Cloud = Trim(Cloud)
         Else

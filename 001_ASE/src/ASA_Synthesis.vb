@@ -1304,8 +1304,8 @@ Public Class ASA_Synthesis
             Dim inlayer As Integer
             For inlayer = 0 To UBound(inwx.Clouds)
                 If inwx.Clouds(inlayer).BaseAltitudeFT > 25000 Then
-                    If inwx.Clouds(inlayer).TypeCloud = 9 Then
-                        inwx.Clouds(inlayer).TypeCloud = 1
+                    If inwx.Clouds(inlayer).TypeCloud = CloudFeature.Cumulus Then
+                        inwx.Clouds(inlayer).TypeCloud = CloudFeature.Cirrus
                     End If
                 End If
             Next

@@ -264,7 +264,7 @@ Partial Public Class Wx_Config_Control
             currWeatherData.Clouds(y).TypeCloud = returnCloudType(cloudLayerArray(4))
         Else
             ' A default of 1 maps back to "Cirrus" in getCloudType.
-            currWeatherData.Clouds(y).TypeCloud = 1
+            currWeatherData.Clouds(y).TypeCloud = Weather.CloudType.CloudFeature.Cirrus
         End If
 
         If (cloudLayerArray(5) IsNot Nothing) And (cloudLayerArray(5) <> "") Then
@@ -378,7 +378,7 @@ Partial Public Class Wx_Config_Control
 
             currWeatherData.Clouds(Index).TypeCloud = returnCloudType(cloudLayerArray(4))
         Else
-            currWeatherData.Clouds(Index).TypeCloud = 1
+            currWeatherData.Clouds(Index).TypeCloud = Weather.CloudType.CloudFeature.Cirrus
         End If
 
         If (cloudLayerArray(5) IsNot Nothing) And (cloudLayerArray(5) <> "") Then

@@ -408,12 +408,12 @@ Partial Public Class Wx_Config_Control
             If Not tempWx.Clouds Is Nothing Then
                 tempWx.Clouds(0).BaseAltitudeFT = 1000
                 tempWx.Clouds(0).Coverage = 8
-                tempWx.Clouds(0).TypeCloud = 9
+                tempWx.Clouds(0).TypeCloud = CloudType.CloudFeature.Cumulus
             Else
                 ReDim tempWx.Clouds(0)
                 tempWx.Clouds(0).BaseAltitudeFT = 1000
                 tempWx.Clouds(0).Coverage = 8
-                tempWx.Clouds(0).TypeCloud = 9
+                tempWx.Clouds(0).TypeCloud = CloudType.CloudFeature.Cumulus
             End If
         End If
         tempWx = PostDecodeSynthesis(tempWx, True)

@@ -250,7 +250,7 @@ Partial Public Class Wx_Config_Control
             For x = 0 To UBound(currWeatherData.Clouds)
                 If currWeatherData.Clouds(x).Coverage > 0 Then
                     sb.Append(getCloudCover(currWeatherData.Clouds(x).Coverage).ToUpper & (currWeatherData.Clouds(x).BaseAltitudeFT \ 100).ToString("000"))
-                    If currWeatherData.Clouds(x).TypeCloud = 10 Then sb.Append("CB")
+                    If currWeatherData.Clouds(x).TypeCloud = Weather.CloudType.CloudFeature.Cumulonimbus Then sb.Append("CB")
                     sb.Append(" ")
                 End If
             Next x

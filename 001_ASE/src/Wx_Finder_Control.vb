@@ -148,7 +148,7 @@ Public Class Wx_Finder_Control
                                         ' coverage 0-2 gives 1, 3-4 gives 2, 5 and up gives 3.
                                         ' With several such layers, the last one wins. A level of
                                         ' 0 means no such layer.
-                                        If wx.Clouds(i - 1).TypeCloud = 10 Then
+                                        If wx.Clouds(i - 1).TypeCloud = Weather.CloudType.CloudFeature.Cumulonimbus Then
                                             cloudCoverBits = 3
                                             If wx.Clouds(i - 1).Coverage < 5 Then
                                                 cloudCoverBits = 2

@@ -367,7 +367,7 @@ Public Class Sim_Encoding
                 ' NS is folded into ST at the final mapping, so the visible effect here is PrecipS
                 ' "F".
                 If inwx.PrecipType > 0 And inwx.Clouds(layer).BaseAltitudeFT < 12000 Then
-                    If inwx.Clouds(layer).TypeCloud = 8 Then
+                    If inwx.Clouds(layer).TypeCloud = WorldData.Weather.CloudType.CloudFeature.Stratus Then
                         [ctype] = "NS"
                         PrecipS = "F"
                     End If
