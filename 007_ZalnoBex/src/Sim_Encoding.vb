@@ -620,7 +620,7 @@ Public Class Sim_Encoding
         If WxStruct.Clouds Is Nothing Then WxStruct.Clouds = New WorldData.Weather.CloudType() {}
         Try
             Dim Rtn As New FSUIPC_Structs.Store_Type, i As Integer
-            Dim Crap As Integer
+            Dim WindDir As Integer
             Dim Cls As String
 
 
@@ -707,14 +707,14 @@ Public Class Sim_Encoding
             'Here is where we play the dangerous card
             For i = 0 To WxStruct.Layers.Length - 1
 
-                Crap = WxStruct.Layers(i).DirectionT
+                WindDir = WxStruct.Layers(i).DirectionT
 
-                If Crap > 359 Then Crap -= 360
-                If Crap < 0 Then Crap += 360
+                If WindDir > 359 Then WindDir -= 360
+                If WindDir < 0 Then WindDir += 360
 
                 ' Degrees become a 16-bit fraction of the circle, e.g. 90 becomes 16384. Only one
                 ' 360 wrap is applied, so the input must lie within -360 to 719.
-                Rtn.Wx_Data.Wind(i).Direction = CUShort((Crap / 360) * 65536) 'Turn wind direction from integer to binary
+                Rtn.Wx_Data.Wind(i).Direction = CUShort((WindDir / 360) * 65536) 'Turn wind direction from integer to binary
                 Rtn.Wx_Data.Wind(i).Speed = CUShort(WxStruct.Layers(i).SpeedKT)
                 ' The surface wind is never written below 2 kt.
                 If Rtn.Wx_Data.Wind(i).Speed < 2 And i = 0 Then Rtn.Wx_Data.Wind(i).Speed = 2
