@@ -618,12 +618,12 @@ Public Class ExtendedIntegration
                     Alternateflag = False
                     ' This tick runs before the increment at the end, so mThisSet + 1 is the set
                     ' about to run.
-                    StatMessage.Message = "Processing set " & CStr(mThisSet + 1).ToString & " of " & txt_NumberofSets.Text & "..."
+                    StatMessage.Message = "Processing set " & CStr(mThisSet + 1) & " of " & txt_NumberofSets.Text & "..."
                     StatMessage.Update()
                 Else
                     Alternateflag = True
                     ' mThisSet was advanced on the previous tick, so it already names this set.
-                    StatMessage.Message = "Processing set " & CStr(mThisSet).ToString & " of " & txt_NumberofSets.Text & "..."
+                    StatMessage.Message = "Processing set " & CStr(mThisSet) & " of " & txt_NumberofSets.Text & "..."
                     StatMessage.Update()
 
                     ' The timer is stopped first so no tick can re-enter while GO_Process_Code
