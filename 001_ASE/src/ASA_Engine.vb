@@ -184,12 +184,12 @@ Public Class ASA_Engine
 
             Loop
 
-            FileClose(LoadFileNum)
             DraroFen_Logging.LogMessage(ASAAppData, "Additional stations database load compete for " & StCtr.ToString & " stations", "ASE_Log.txt", False, True)
 
         Catch ex As Exception
-            If LoadFileNum > 0 Then FileClose(LoadFileNum)
             DraroFen_Logging.LogMessage(ASAAppData, "Additional stations database load error: " & ex.Message, "ASE_Log.txt", False, True)
+        Finally
+            If LoadFileNum > 0 Then FileClose(LoadFileNum)
         End Try
 
     End Sub
@@ -902,7 +902,7 @@ Public Class ASA_Engine
         Try
             ' The exe name is joined to the path with no separator, so the path must end with "\".
             ' An fsVersion other than FSX or FS9 leaves FileName empty, Start throws, and the
-            ' Catch restores the working directory and reports the failure.
+            ' Catch reports the failure.
             Dim FSV As New Process
             Select Case fsVersion
                 Case "FSX"
@@ -916,13 +916,13 @@ Public Class ASA_Engine
             End Select
 
             FSV.Start()
-            ' Puts the working directory back to the engine folder after launching.
-            Directory.SetCurrentDirectory(ASAAppPath)
 
         Catch ex As Exception
-            Directory.SetCurrentDirectory(ASAAppPath)
             DraroFen_Logging.LogMessage(ASAAppData, "Unable to start " & fsVersion & ": " & ex.Message, "ASE_Log.txt", False, True)
             MessageBox.Show("Unable to start " & fsVersion & ": " & ex.Message)
+        Finally
+            ' Puts the working directory back to the engine folder after launching.
+            Directory.SetCurrentDirectory(ASAAppPath)
         End Try
     End Sub
 

@@ -78,10 +78,10 @@ Public Class ASA_Options
                 PrintLine(i, "fsVersion=" & fsVersion)
                 PrintLine(i, "ChooseFSVersionatStartup=" & chooseFSVersionatStartup.ToString)
                 PrintLine(i, "CurrOptionsFile=" & currOptionsFile)
-                FileClose(i)
             Catch ex As Exception
-                FileClose(i)
                 LogMessage(ASAAppData, "Error saving configuration: " & ex.Message, "ASE_Log.txt", False, True)
+            Finally
+                FileClose(i)
             End Try
         End If
     End Sub
@@ -101,10 +101,10 @@ Public Class ASA_Options
                         ' file reads back the same.
                         PrintLine(i, pOptions(j).Name & " = " & pOptions(j).Value.ToString)
                     Next
-                    FileClose(i)
                 Catch ex As Exception
-                    FileClose(i)
                     LogMessage(ASAAppData, "Error saving options: " & ex.Message, "ASE_Log.txt", False, True)
+                Finally
+                    FileClose(i)
                 End Try
             End If
         End If

@@ -136,11 +136,9 @@ Public Class ASA_Paths
             PrintLine(opsfile, "SuppressionRange=300")
             PrintLine(opsfile, "StartupWave=True")
             PrintLine(opsfile, "DatFileOverwriteUserEdit=0")
+        Finally
             ' Close the file.
             FileClose(opsfile)
-        Catch e As Exception
-            FileClose(opsfile)
-            Throw
         End Try
     End Sub
 

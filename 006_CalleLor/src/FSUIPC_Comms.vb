@@ -239,9 +239,9 @@ Public Class FSUIPC_Comms
             If Not mFSUIPCFunctions Is Nothing Then
                 lResult = mFSUIPCFunctions.FSUIPC_Get(tokenArray(2), lValue)
                 ' The top three bits of the byte are matched as one value. 128 selects com 1 transmit
-                ' and 64 selects com 2 transmit; adding 32 (160, 96) also sets receive all. Every assignment is
-                ' guarded by lResult, so a failed Get leaves the previous flags unchanged even
-                ' though lValue is then 0 and falls to Case Else.
+                ' and 64 selects com 2 transmit; adding 32 (160, 96) also sets receive all. Every
+                ' assignment is guarded by lResult, so a failed Get leaves the previous flags
+                ' unchanged even though lValue is then 0 and falls to Case Else.
                 Select Case lValue And &HE0
                     Case 64
                         If lResult Then mStruct9.com1transmit = False
