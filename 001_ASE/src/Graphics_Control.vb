@@ -79,6 +79,10 @@ Public Class Graphics_Control
 
         btn_screenshot.Enabled = Not ASA_Data.bFSNonLocal
 
+        ' Selecting its node reads the preselected snapshot's flags and disables Delete for the
+        ' installed one, as a click on it does.
+        SelectNodeByCaptureName()
+
 
         bLoading = False
 

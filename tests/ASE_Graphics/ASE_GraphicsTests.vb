@@ -182,13 +182,17 @@ Public Class ASE_GraphicsTests
             Silent(sim, "Kept", "Stormy")
             Silent(sim, "Gone", "Stormy")
             Ctl(Of TreeView)(g, "tv_capture").SelectedNode = Node(g, "Kept")
+            Ctl(Of CheckBox)(g, "chk_autoselect").Checked = False
             Click(g, "btn_install_capture")
             Ctl(Of TreeView)(g, "tv_capture").SelectedNode = Node(g, "Gone")
             Using Answer(seen, "Delete Snapshot|btn_OK", "Reassign Weather Influence|btn_OK||Clear")
                 Click(g, "btn_delete_capture")
+                ' The reloaded screen holds the installed snapshot, which cannot be deleted.
+                Assert.False(Ctl(Of Button)(g, "btn_delete_capture").Enabled)
                 Click(g, "btn_reassign_wxinf")
             End Using
             Assert.Equal("Clear", DraroFen_INIFile.ReadIni(sim & "Snapshots/Kept/snapshot.cfg", "Snapshot Config", "WxInf"))
+            Assert.Equal("False", DraroFen_INIFile.ReadIni(sim & "Snapshots/Kept/snapshot.cfg", "Snapshot Config", "WxInfAutoSelect"))
             Assert.Equal(2, seen.Count)
         Finally
             Finish(host)
