@@ -290,13 +290,13 @@ Public Class FSUIPC_Environment
 
     Private Sub RequestReadAltitudeAboveGround()
 
-        Dim offset As Integer = &H570
-        Dim nbytes As Integer = 8
+        Dim offset As Integer = &H20
+        Dim nbytes As Integer = 4
         Dim alt As Integer
         Dim mBool As Boolean = False
         Dim mError As String = Nothing
 
-        alt = 0                 'Altitude in metres
+        alt = 0                 'Ground altitude in metres times 256
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 mBool = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Read(offset, nbytes, tokenArray(3), alt)
@@ -316,14 +316,15 @@ Public Class FSUIPC_Environment
         Dim dwResult As Integer
         Dim mError As String = Nothing
         Dim mBool As Boolean = False
-        Dim mVal As Long
+        Dim mVal As Integer
 
         Try
             If FSUIPC_Data.mFSUIPCFunctions IsNot Nothing Then
                 mBool = FSUIPC_Data.mFSUIPCFunctions.FSUIPC_Get(tokenArray(3), mVal)
                 If mBool = True Then
-                    ' Uses the same scaling as altitude: metres times 2^32, converted to feet.
-                    FSUIPC_Data.mStruct5.altitudeAboveGround = mVal * 3.28084 / 4294967296.0
+                    ' The ground altitude is metres times 256. In feet it is taken off the altitude that
+                    ' RequestGetAltitude has just set.
+                    FSUIPC_Data.mStruct5.altitudeAboveGround = FSUIPC_Data.mStruct5.altitude - mVal * 3.28084 / 256.0
                 End If
                 mResult = dwResult
             End If
